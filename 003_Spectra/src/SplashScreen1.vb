@@ -1,0 +1,17 @@
+Public NotInheritable Class SplashScreen1
+
+    Private Sub SplashScreen1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        If My.Application.Info.Title <> "" Then
+            ApplicationTitle.Text = My.Application.Info.Title
+        Else
+            ApplicationTitle.Text = System.IO.Path.GetFileNameWithoutExtension(My.Application.Info.AssemblyName)
+        End If
+
+        ' The label text is a format string, so the minor number pads to two digits: 1.5 shows as
+        ' Version 1.05.
+        Version.Text = System.String.Format(Version.Text, My.Application.Info.Version.Major, My.Application.Info.Version.Minor)
+
+        Copyright.Text = My.Application.Info.Copyright
+    End Sub
+
+End Class
