@@ -84,7 +84,7 @@ Public Class dlgPaftaIndex
     End Sub
 
     Private Sub Dialog4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        PictureBox1.Load(My.Application.Info.DirectoryPath + "\Resources\Tr.png")
+        PictureBox1.Load(IO.Path.Combine(My.Application.Info.DirectoryPath, "Resources", "Tr.png"))
     End Sub
 
     Public Function FindCentralMeridianGK(ByVal mL As Double) As Short

@@ -24,6 +24,10 @@ Public Class frmCAD
 
     Public Sub New()
         InitializeComponent()
+        MyCursors = New CAD.Cursors
+        MyDelaunay = New CAD.Delaunay
+        ' The picture box is black, so the zoom window is drawn in white.
+        ZoomRectangleColor = Color.White
         AddHandler PictureBox1.MouseDown, AddressOf PictureBox1_MouseDown
         AddHandler PictureBox1.MouseMove, AddressOf PictureBox1_MouseMove1
     End Sub
@@ -76,7 +80,7 @@ Public Class frmCAD
         Dim i As Short
         ' This must walk the same index range as DrawPaths, or transformed and drawn layers drift
         ' apart.
-        For i = 0 To MyLayerPath.GetUpperBound(0) - 1
+        For i = 0 To CShort(MyLayerPath.GetUpperBound(0) - 1)
             MyLayerPath(i).Transform(translateMatrix)
         Next
         ' The selection path gets the same matrix so the highlight stays on its object.
@@ -114,6 +118,67 @@ Public Class frmCAD
             TransformPaths(translateMatrix)
         End If
         DrawPaths()
+    End Sub
+    Private Sub PictureBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If e.Button = Windows.Forms.MouseButtons.Middle Then
+            ' The middle button starts a pan; MouseUp ends it and restores the cursor.
+            tmpPoint = New PointF(e.X, e.Y)
+            MyCursors.Last = PictureBox1.Cursor
+            PictureBox1.Cursor = MyCursors.Pan
+        ElseIf e.Button = Windows.Forms.MouseButtons.Left Then
+            Dim translateMatrix As New Matrix
+            ' The same centring offset as the wheel, so a click zooms one step about the centre.
+            Dim ShiftX As Double = (MyDevice.Width - (MyDevice.Width / ZoomFactor)) / 2
+            Dim ShiftY As Double = (MyDevice.Height - (MyDevice.Height / ZoomFactor)) / 2
+            Select Case MyUser.ActiveCommand
+                Case "ZoomIn", "ZoomOut"
+                    If MyUser.ActiveCommand = "ZoomIn" Then
+                        CADZoomIn(translateMatrix, ShiftX, ShiftY)
+                    Else
+                        CADZoomOut(translateMatrix, ShiftX, ShiftY)
+                    End If
+                    If MyLayerPath(0).PointCount > 0 Then TransformPaths(translateMatrix)
+                    DrawPaths()
+                Case "ZoomWindow"
+                    ' The first click fixes one corner, the second the other; the window between
+                    ' them then fills the picture box.
+                    If IsNothing(UserPnt1) Then
+                        WindowPnt1 = New PointF(e.X, e.Y)
+                        UserPnt1 = New CAD.Drawing.Point(e.X, e.Y).ToWorld
+                    Else
+                        WindowPnt2 = New PointF(e.X, e.Y)
+                        UserPnt2 = New CAD.Drawing.Point(e.X, e.Y).ToWorld
+                        Dim Window As New CAD.World
+                        Window.MinPoint = New CAD.Drawing.Point(Min(UserPnt1.X, UserPnt2.X), Min(UserPnt1.Y, UserPnt2.Y), 0)
+                        Window.MaxPoint = New CAD.Drawing.Point(Max(UserPnt1.X, UserPnt2.X), Max(UserPnt1.Y, UserPnt2.Y), 0)
+                        MyScreen = ScreenExtrem(Window, PictureBox1)
+                        UserPnt1 = Nothing
+                        MyCAD.BuildPath(PictureBox1.Height, MyDataEnvironment.Ds)
+                        DrawPaths()
+                    End If
+            End Select
+        End If
+    End Sub
+    Private Sub PictureBox1_MouseMove1(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' World Y is the northing (X column) and world X the easting (Y column).
+        MyUser.CurrentScreenPoint = New CAD.Drawing.Point(e.X, e.Y)
+        MyUser.CurrentWorldPoint = MyUser.CurrentScreenPoint.ToWorld
+        ToolStripStatusLabel1.Text = "X: " & MyUser.CurrentWorldPoint.Y.ToString(strCoordDisplayDecimalFormat)
+        ToolStripStatusLabel2.Text = "Y: " & MyUser.CurrentWorldPoint.X.ToString(strCoordDisplayDecimalFormat)
+        If e.Button = Windows.Forms.MouseButtons.Middle Then
+            ' Panning: the paths follow the mouse, and MinPoint moves the other way in world units.
+            Dim translateMatrix As New Matrix
+            translateMatrix.Translate(CSng(e.X - tmpPoint.X), CSng(e.Y - tmpPoint.Y))
+            MyScreen.MinPoint.X -= (e.X - tmpPoint.X) / MyScreen.m
+            MyScreen.MinPoint.Y += (e.Y - tmpPoint.Y) / MyScreen.m
+            tmpPoint = New PointF(e.X, e.Y)
+            TransformPaths(translateMatrix)
+            DrawPaths()
+        ElseIf MyUser.ActiveCommand = "ZoomWindow" AndAlso Not IsNothing(UserPnt1) Then
+            DrawPaths()
+            ZoomRectangle = New Rectangle(CInt(Min(WindowPnt1.X, e.X)), CInt(Min(WindowPnt1.Y, e.Y)), CInt(Abs(e.X - WindowPnt1.X)), CInt(Abs(e.Y - WindowPnt1.Y)))
+            PictureBox1.CreateGraphics.DrawRectangle(New Pen(ZoomRectangleColor), ZoomRectangle)
+        End If
     End Sub
     Private Sub CADZoomExtend()
 
@@ -164,7 +229,7 @@ Public Class frmCAD
             ' the next repaint of the box erases them.
             PictureBox1.Refresh()
             PictureBox1.CreateGraphics.SmoothingMode = SmoothingMode.HighSpeed
-            For i = 0 To MyLayerPath.GetUpperBound(0) - 1
+            For i = 0 To CShort(MyLayerPath.GetUpperBound(0) - 1)
                 ' Path i takes its colour from row i of the Layer table, so path order must match
                 ' the row order.
                 PictureBox1.CreateGraphics.DrawPath(GetPen(MyDataEnvironment.Ds.Tables("Layer").Rows(i)), MyLayerPath(i))
