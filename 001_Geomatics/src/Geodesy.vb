@@ -300,10 +300,11 @@ Public Class Geodesy
             Dim dblSaniye As Double = BToDerece()
             Dim S As Double = Frac(Frac(dblSaniye) * 60) * 60
             ' N5 can round seconds such as 59.999996 up to 60.00000. Then the minute is raised by
-            ' one and 0 seconds are printed. Example: 30.2499999999 degrees gives 30 15 0.00000
-            ' instead of 30 14 60.00000. Right pads the minutes to two digits, so 5 becomes 05.
+            ' one and 0 seconds are printed, and a minute of 60 carries into the degree. Example:
+            ' 30.2499999999 degrees gives 30 15 0.00000 instead of 30 14 60.00000, and
+            ' 29.9999999999 gives 30 00 0.00000. Right pads the minutes to two digits, so 5 becomes 05.
             If S.ToString(strDMSSaniyeFormat).StartsWith("60") Then
-                Return Int(dblSaniye).ToString & " " & Microsoft.VisualBasic.Right("0" & Int(Frac(dblSaniye) * 60 + 1).ToString, 2) & " " & (0).ToString(strDMSSaniyeFormat)
+                Return Int(dblSaniye + 1 / 120).ToString & " " & Microsoft.VisualBasic.Right("0" & (Int(Frac(dblSaniye) * 60 + 1) Mod 60).ToString, 2) & " " & (0).ToString(strDMSSaniyeFormat)
             Else
                 Return Int(dblSaniye).ToString & " " & Microsoft.VisualBasic.Right("0" & Int(Frac(dblSaniye) * 60).ToString, 2) & " " & (Frac(Frac(dblSaniye) * 60) * 60).ToString(strDMSSaniyeFormat)
             End If
@@ -313,7 +314,7 @@ Public Class Geodesy
             Dim dblSaniye As Double = LToDerece()
             Dim S As Double = Frac(Frac(dblSaniye) * 60) * 60
             If S.ToString(strDMSSaniyeFormat).StartsWith("60") Then
-                Return Int(dblSaniye).ToString & " " & Microsoft.VisualBasic.Right("0" & Int(Frac(dblSaniye) * 60 + 1).ToString, 2) & " " & (0).ToString(strDMSSaniyeFormat)
+                Return Int(dblSaniye + 1 / 120).ToString & " " & Microsoft.VisualBasic.Right("0" & (Int(Frac(dblSaniye) * 60 + 1) Mod 60).ToString, 2) & " " & (0).ToString(strDMSSaniyeFormat)
             Else
                 Return Int(dblSaniye).ToString & " " & Microsoft.VisualBasic.Right("0" & Int(Frac(dblSaniye) * 60).ToString, 2) & " " & (Frac(Frac(dblSaniye) * 60) * 60).ToString(strDMSSaniyeFormat)
             End If
@@ -323,7 +324,7 @@ Public Class Geodesy
             Dim dblSaniye As Double = BToDerece()
             Dim S As Double = Frac(Frac(dblSaniye) * 60) * 60
             If S.ToString(strDMSSaniyeFormat).StartsWith("60") Then
-                Return Int(dblSaniye).ToString & "° " & Microsoft.VisualBasic.Right("0" & Int(Frac(dblSaniye) * 60 + 1).ToString, 2) & "' " & (0).ToString(mstrDMSSaniyeFormat) & """"
+                Return Int(dblSaniye + 1 / 120).ToString & "° " & Microsoft.VisualBasic.Right("0" & (Int(Frac(dblSaniye) * 60 + 1) Mod 60).ToString, 2) & "' " & (0).ToString(mstrDMSSaniyeFormat) & """"
             Else
                 Return Int(dblSaniye).ToString & "° " & Microsoft.VisualBasic.Right("0" & Int(Frac(dblSaniye) * 60).ToString, 2) & "' " & (Frac(Frac(dblSaniye) * 60) * 60).ToString(mstrDMSSaniyeFormat) & """"
             End If
@@ -333,7 +334,7 @@ Public Class Geodesy
             Dim dblSaniye As Double = LToDerece()
             Dim S As Double = Frac(Frac(dblSaniye) * 60) * 60
             If S.ToString(strDMSSaniyeFormat).StartsWith("60") Then
-                Return Int(dblSaniye).ToString & "° " & Microsoft.VisualBasic.Right("0" & Int(Frac(dblSaniye) * 60 + 1).ToString, 2) & "' " & (0).ToString(mstrDMSSaniyeFormat) & """"
+                Return Int(dblSaniye + 1 / 120).ToString & "° " & Microsoft.VisualBasic.Right("0" & (Int(Frac(dblSaniye) * 60 + 1) Mod 60).ToString, 2) & "' " & (0).ToString(mstrDMSSaniyeFormat) & """"
             Else
                 Return Int(dblSaniye).ToString & "° " & Microsoft.VisualBasic.Right("0" & Int(Frac(dblSaniye) * 60).ToString, 2) & "' " & (Frac(Frac(dblSaniye) * 60) * 60).ToString(mstrDMSSaniyeFormat) & """"
             End If

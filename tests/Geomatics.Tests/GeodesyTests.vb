@@ -94,6 +94,8 @@ Public Class GeodesyTests
         Dim r As New GeodeticPoint(30.2499999999, 30.2499999999, 0, 0)
         Assert.Equal("30 15 " & (0).ToString("N5"), r.BToDMS())
         Assert.Equal("30° 15' " & (0).ToString("N5") & """", r.LToDMS(True))
+        ' A minute of 60 carries into the degree.
+        Assert.Equal("30 00 " & (0).ToString("N5"), New GeodeticPoint(29.9999999999, 0, 0, 0).BToDMS())
         ' Fewer than three parts are read as decimal degrees.
         Dim d As New GeodeticPoint("39.5", "32.25", 0, 0)
         Assert.Equal(39.5, d.BToDerece, 12)
