@@ -391,7 +391,7 @@ Partial Public Class Form1
                     NCNRow = MyReader.ReadFields
                     NCNRowtemp = NCNRow
                     ' Up to eight values are kept. Values after Z are passed through to the grid
-                    ' unchanged.
+                    ' unchanged, as many as the grid has columns.
                     Array.Resize(NCNRowtemp, 8)
                     Dim j As Int32 = 0
                     For i = 0 To NCNRow.Length - 1
@@ -410,6 +410,7 @@ Partial Public Class Form1
                     NCNRowtemp(1) = MyX.ToString("G")
                     NCNRowtemp(2) = MyY.ToString("G")
                     NCNRowtemp(3) = MyZ.ToString("G")
+                    Array.Resize(NCNRowtemp, PointsGridView.ColumnCount)
                     PointsGridView.Rows.Add(NCNRowtemp)
                 Catch ex As Exception
                     MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)

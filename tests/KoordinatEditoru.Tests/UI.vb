@@ -20,6 +20,19 @@ Public Module UI
         timer.Start()
     End Sub
 
+    ''' <summary>Clicks the button named answer on the next message box.</summary>
+    Public Sub AnswerMessageBox(ByVal answer As String)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name.Contains("MessageBox"))
+                                   If f IsNot Nothing Then
+                                       timer.Stop()
+                                       f.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = answer).PerformClick()
+                                   End If
+                               End Sub
+        timer.Start()
+    End Sub
+
     ''' <summary>Closes every message box shown while action runs and returns their count.</summary>
     Public Function MessageBoxesDuring(ByVal action As Action) As Integer
         Dim count As Integer
