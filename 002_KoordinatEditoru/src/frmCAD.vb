@@ -94,11 +94,19 @@ Public Class frmCAD
         ' Only the sign is used below, so every event zooms exactly one step.
         MouseMoveValue = CInt(e.Delta * SystemInformation.MouseWheelScrollLines / 120)
 
-        Dim ShiftX, ShiftY As Double
-        Dim translateMatrix As New Matrix
         Dim ZoomDirection As Short
 
         ZoomDirection = CShort(Sign(MouseMoveValue))
+        CADZoomStep(ZoomDirection)
+    End Sub
+    ''' <summary>
+    ''' One ZoomFactor step about the view centre: in for a positive direction, out for a negative
+    ''' one. The wheel and the ZoomIn and ZoomOut clicks both go through here.
+    ''' </summary>
+    Private Sub CADZoomStep(ByVal ZoomDirection As Short)
+        Dim ShiftX, ShiftY As Double
+        Dim translateMatrix As New Matrix
+
         'Başlangıç noktalarını bir düşüncede eşitliyoruz.
         'Sonra eğer boyutlar büyüyorsa başlangıç pozisyonu değişecek.
         ShiftX = (MyDevice.Width - (MyDevice.Width / ZoomFactor)) / 2
@@ -126,19 +134,11 @@ Public Class frmCAD
             MyCursors.Last = PictureBox1.Cursor
             PictureBox1.Cursor = MyCursors.Pan
         ElseIf e.Button = Windows.Forms.MouseButtons.Left Then
-            Dim translateMatrix As New Matrix
-            ' The same centring offset as the wheel, so a click zooms one step about the centre.
-            Dim ShiftX As Double = (MyDevice.Width - (MyDevice.Width / ZoomFactor)) / 2
-            Dim ShiftY As Double = (MyDevice.Height - (MyDevice.Height / ZoomFactor)) / 2
             Select Case MyUser.ActiveCommand
-                Case "ZoomIn", "ZoomOut"
-                    If MyUser.ActiveCommand = "ZoomIn" Then
-                        CADZoomIn(translateMatrix, ShiftX, ShiftY)
-                    Else
-                        CADZoomOut(translateMatrix, ShiftX, ShiftY)
-                    End If
-                    If MyLayerPath(0).PointCount > 0 Then TransformPaths(translateMatrix)
-                    DrawPaths()
+                Case "ZoomIn"
+                    CADZoomStep(1)
+                Case "ZoomOut"
+                    CADZoomStep(-1)
                 Case "ZoomWindow"
                     ' The first click fixes one corner, the second the other; the window between
                     ' them then fills the picture box.
