@@ -35,13 +35,20 @@ Public Class frmMain
     End Function
 
     ''' <summary>
+    ''' The cell's text with the local decimal separator; an empty cell gives "".
+    ''' </summary>
+    Private Function CellText(ByVal mRow As DataGridViewRow, ByVal mColumn As Integer) As String
+        Return ValidateNumberDecimalSeparator(Convert.ToString(mRow.Cells(mColumn).Value))
+    End Function
+
+    ''' <summary>
     ''' CAR reads X, Y, Z; GEO reads latitude and longitude as degrees or "d m s" text and the
     ''' ellipsoidal height; PRO reads northing, easting and orthometric height.
     ''' </summary>
     Private Function ToGeodeticPoint(ByVal mRow As DataGridViewRow, ByVal mProjection As Projection) As GeodeticPoint
-        Dim mX As String = ValidateNumberDecimalSeparator(Convert.ToString(mRow.Cells(1).Value))
-        Dim mY As String = ValidateNumberDecimalSeparator(Convert.ToString(mRow.Cells(2).Value))
-        Dim mZ As String = ValidateNumberDecimalSeparator(Convert.ToString(mRow.Cells(3).Value))
+        Dim mX As String = CellText(mRow, 1)
+        Dim mY As String = CellText(mRow, 2)
+        Dim mZ As String = CellText(mRow, 3)
         Select Case cmbKaynakSistem.Text
             Case "CAR"
                 Return New GeodeticPoint(mProjection.RefDatum, CDbl(mX), CDbl(mY), CDbl(mZ))
@@ -114,8 +121,7 @@ Public Class frmMain
         Try
             For Each mRow As DataGridViewRow In DataGridView1.Rows
                 If Not mRow.IsNewRow Then
-                    MyDataEnvironment.NewPoint("NOKTA", Convert.ToString(mRow.Cells(0).Value), CDbl(ValidateNumberDecimalSeparator(Convert.ToString(mRow.Cells(1).Value))), _
-                        CDbl(ValidateNumberDecimalSeparator(Convert.ToString(mRow.Cells(2).Value))), CDbl(ValidateNumberDecimalSeparator(Convert.ToString(mRow.Cells(3).Value))))
+                    MyDataEnvironment.NewPoint("NOKTA", Convert.ToString(mRow.Cells(0).Value), CDbl(CellText(mRow, 1)), CDbl(CellText(mRow, 2)), CDbl(CellText(mRow, 3)))
                 End If
             Next
         Catch ex As Exception
