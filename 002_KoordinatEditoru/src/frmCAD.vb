@@ -30,6 +30,13 @@ Public Class frmCAD
         ZoomRectangleColor = Color.White
         AddHandler PictureBox1.MouseDown, AddressOf PictureBox1_MouseDown
         AddHandler PictureBox1.MouseMove, AddressOf PictureBox1_MouseMove1
+        ' Mono neither paints a form that its controls cover nor sizes the top panel to both its
+        ' strips, so the paths are drawn on the content panel's paint too and the panel keeps
+        ' the height of the menu and the toolbar.
+        AddHandler ToolStripContainer2.ContentPanel.Paint, AddressOf Form2_Paint
+        ToolStripContainer2.TopToolStripPanel.AutoSize = False
+        ToolStripContainer2.TopToolStripPanel.Height = MenuStrip1.Height + ToolStrip1.Height
+        ToolStrip1.PerformLayout()
     End Sub
 
     Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -37,6 +37,20 @@ Public Class FrmCADTests
     End Sub
 
     <Fact>
+    Public Sub Open_DrawsThePointsBelowTheWholeToolbar()
+        MyLayerPath = New GraphicsPath(255) {}
+        Using f = Open()
+            Dim t = Now
+            While MyLayerPath(0) Is Nothing AndAlso (Now - t).TotalSeconds < 3
+                Application.DoEvents()
+            End While
+            Assert.True(MyLayerPath(0).PointCount > 6)
+            Assert.True(f.ToolStripContainer2.ContentPanel.Top >= f.ToolStrip1.Bottom)
+            Assert.Equal(f.ToolStripButton1.Bounds.Right, f.ZoomInButton.Bounds.Left)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ZoomInAndOut_ByToolbarCommandAndClick()
         Using f = Open()
             Dim m0 = MyScreen.m, x0 = MyScreen.MinPoint.X
