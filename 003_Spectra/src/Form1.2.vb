@@ -443,19 +443,19 @@ Partial Public Class Form1
                             If MyString = ObservationsGridView.Rows.Item(i).Cells(0).Value.ToString Then
                                 ' Field order is target, horizontal (5 decimals), vertical (5
                                 ' decimals), slope distance (3 decimals), reflector height (3
-                                ' decimals). Replace turns a comma decimal into a point: 12.5
-                                ' formatted "N5" under a comma culture is "12,50000", written as
-                                ' "12.50000".
-                                MyLine = ObservationsGridView.Rows.Item(i).Cells(2).Value.ToString & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(4).Value)).ToString("N5").Replace(",", ".") & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(5).Value)).ToString("N5").Replace(",", ".") & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(6).Value)).ToString("N3").Replace(",", ".") & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(3).Value)).ToString("N3").Replace(",", ".")
+                                ' decimals), with no group separators. Replace turns a comma
+                                ' decimal into a point: 12.5 formatted "F5" under a comma culture
+                                ' is "12,50000", written as "12.50000".
+                                MyLine = ObservationsGridView.Rows.Item(i).Cells(2).Value.ToString & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(4).Value)).ToString("F5").Replace(",", ".") & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(5).Value)).ToString("F5").Replace(",", ".") & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(6).Value)).ToString("F3").Replace(",", ".") & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(3).Value)).ToString("F3").Replace(",", ".")
                                 .WriteLine(MyLine)
                             Else
                                 ' The station line carries zero angles and zero distance, with the
                                 ' instrument height last. This is the form the reader checks for
                                 ' at the zero-angle test.
-                                MyLine = ObservationsGridView.Rows.Item(i).Cells(0).Value.ToString & MySpace & (CDbl(0).ToString("N5").Replace(",", ".")) & MySpace & (CDbl(0).ToString("N5").Replace(",", ".")) & MySpace & (CDbl(0).ToString("N3").Replace(",", ".")) & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(1).Value)).ToString("N3").Replace(",", ".")
+                                MyLine = ObservationsGridView.Rows.Item(i).Cells(0).Value.ToString & MySpace & (CDbl(0).ToString("F5").Replace(",", ".")) & MySpace & (CDbl(0).ToString("F5").Replace(",", ".")) & MySpace & (CDbl(0).ToString("F3").Replace(",", ".")) & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(1).Value)).ToString("F3").Replace(",", ".")
                                 .WriteLine(MyLine)
 
-                                MyLine = ObservationsGridView.Rows.Item(i).Cells(2).Value.ToString & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(4).Value)).ToString("N5").Replace(",", ".") & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(5).Value)).ToString("N5").Replace(",", ".") & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(6).Value)).ToString("N3").Replace(",", ".") & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(3).Value)).ToString("N3").Replace(",", ".")
+                                MyLine = ObservationsGridView.Rows.Item(i).Cells(2).Value.ToString & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(4).Value)).ToString("F5").Replace(",", ".") & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(5).Value)).ToString("F5").Replace(",", ".") & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(6).Value)).ToString("F3").Replace(",", ".") & MySpace & (CDbl(ObservationsGridView.Rows.Item(i).Cells(3).Value)).ToString("F3").Replace(",", ".")
                                 .WriteLine(MyLine)
                             End If
 

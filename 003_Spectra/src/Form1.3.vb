@@ -21,7 +21,7 @@ Partial Public Class Form1
                 ' same bound is used for every grid loop here.
                 For i = 0 To ObservationsGridView.RowCount - 2
                     If ObservationsGridView.Rows(i).Cells(0).Value.ToString <> "" Then
-                        MyString = ObservationsGridView.Rows(i).Cells(0).Value.ToString + MyListSeparator + ObservationsGridView.Rows(i).Cells(1).Value.ToString + MyListSeparator + ObservationsGridView.Rows(i).Cells(2).Value.ToString + MyListSeparator + ObservationsGridView.Rows(i).Cells(3).Value.ToString + MyListSeparator + ObservationsGridView.Rows(i).Cells(4).Value.ToString + MyListSeparator + ObservationsGridView.Rows(i).Cells(5).Value.ToString + MyListSeparator + ObservationsGridView.Rows(i).Cells(6).Value.ToString + MyListSeparator + ObservationsGridView.Rows(i).Cells(7).Value.ToString + MyListSeparator + ObservationsGridView.Rows(i).Cells(8).Value.ToString + MyListSeparator + ObservationsGridView.Rows(i).Cells(9).Value.ToString + MyListSeparator + ObservationsGridView.Rows(i).Cells(10).Value.ToString
+                        MyString = CStr(ObservationsGridView.Rows(i).Cells(0).Value) + MyListSeparator + CStr(ObservationsGridView.Rows(i).Cells(1).Value) + MyListSeparator + CStr(ObservationsGridView.Rows(i).Cells(2).Value) + MyListSeparator + CStr(ObservationsGridView.Rows(i).Cells(3).Value) + MyListSeparator + CStr(ObservationsGridView.Rows(i).Cells(4).Value) + MyListSeparator + CStr(ObservationsGridView.Rows(i).Cells(5).Value) + MyListSeparator + CStr(ObservationsGridView.Rows(i).Cells(6).Value) + MyListSeparator + CStr(ObservationsGridView.Rows(i).Cells(7).Value) + MyListSeparator + CStr(ObservationsGridView.Rows(i).Cells(8).Value) + MyListSeparator + CStr(ObservationsGridView.Rows(i).Cells(9).Value) + MyListSeparator + CStr(ObservationsGridView.Rows(i).Cells(10).Value)
                         MyStreamWriter.WriteLine(MyString)
                     End If
                 Next
@@ -240,16 +240,16 @@ Partial Public Class Form1
         Return mJob
     End Function
     ''' <summary>
-    ''' Writes with three decimals ("N3"), using the current culture's separators. Any error ends
-    ''' writing with no message.
+    ''' Writes with three decimals ("F3"), using the current culture's decimal mark and no group
+    ''' separators. Any error ends writing with no message.
     ''' </summary>
     Private Sub WriteJob(ByVal CalculatedJob)
         Try
             For Each mSession As Survey.Session In CalculatedJob
                 For Each mObs As Survey.Observation In mSession.Observations
-                    ObservationsGridView.Rows(mObs.ID).Cells(8).Value = mObs.TakeometriNokta.X.ToString("N3")
-                    ObservationsGridView.Rows(mObs.ID).Cells(9).Value = mObs.TakeometriNokta.Y.ToString("N3")
-                    ObservationsGridView.Rows(mObs.ID).Cells(10).Value = mObs.TakeometriNokta.Z.ToString("N3")
+                    ObservationsGridView.Rows(mObs.ID).Cells(8).Value = mObs.TakeometriNokta.X.ToString("F3")
+                    ObservationsGridView.Rows(mObs.ID).Cells(9).Value = mObs.TakeometriNokta.Y.ToString("F3")
+                    ObservationsGridView.Rows(mObs.ID).Cells(10).Value = mObs.TakeometriNokta.Z.ToString("F3")
                 Next
             Next
         Catch ex As Exception

@@ -98,16 +98,17 @@ Public Class Form1Tests
     <Fact>
     Public Sub YdeWriter_WrittenFileReadsBackTheSameObservations()
         Using f = Open()
-            Run(f, "YDEReader", Temp("S1 0.00000 0.00000 0.000 1.500", "B1 0.00000 0.00000 141.421 1.600", "P1 100.00000 99.50000 100.000 1.700",
+            Run(f, "YDEReader", Temp("S1 0.00000 0.00000 0.000 1.500", "B1 0.00000 0.00000 141.421 1.600", "P1 100.00000 99.50000 1234.567 1.700",
                                      "S2 0.00000 0.00000 0.000 1.400", "B2 0.00000 0.00000 90.000 1.400", "P2 150.00000 90.00000 200.000 1.200"))
             Dim before = Enumerable.Range(0, 4).Select(Function(i) Row(f.ObservationsGridView, i, 7)).ToArray()
             Dim path = IO.Path.GetTempFileName()
             Run(f, "YDEWriter", path)
             Assert.Equal("S1 0.00000 0.00000 0.000 1.500", File.ReadLines(path).First())
             f.ObservationsGridView.Rows.Clear()
-            Run(f, "YDEReader", path)
+            Assert.Equal(0, MessageBoxesDuring(Sub() Run(f, "YDEReader", path)))
             Assert.Equal(before, Enumerable.Range(0, 4).Select(Function(i) Row(f.ObservationsGridView, i, 7)).ToArray())
             Assert.Equal("S2|1.4|P2|1.2|150|90|200", before(3))
+            Assert.Equal("S1|1.5|P1|1.7|100|99.5|1234.567", before(1))
         End Using
     End Sub
 
@@ -116,25 +117,34 @@ Public Class Form1Tests
         Using f = Job()
             ' Backsight bearings: S1 to B1 needs +200 (150 gon), S2 to B2 needs +400 (350 gon).
             Assert.Equal({"929.289", "929.289", "99.900"}, {f.ObservationsGridView.Rows(1).Cells(8).Value, f.ObservationsGridView.Rows(1).Cells(9).Value, f.ObservationsGridView.Rows(1).Cells(10).Value})
-            Assert.Equal({"2,139.680", "2,139.680", "81.487"}, {f.ObservationsGridView.Rows(3).Cells(8).Value, f.ObservationsGridView.Rows(3).Cells(9).Value, f.ObservationsGridView.Rows(3).Cells(10).Value})
+            Assert.Equal({"2139.680", "2139.680", "81.487"}, {f.ObservationsGridView.Rows(3).Cells(8).Value, f.ObservationsGridView.Rows(3).Cells(9).Value, f.ObservationsGridView.Rows(3).Cells(10).Value})
             Assert.Equal(900, CDbl(f.ObservationsGridView.Rows(0).Cells(8).Value), 2)
         End Using
     End Sub
 
     <Fact>
-    Public Sub CsvAndNcn_AreWrittenFromComputedJob()
-        Using f = Job()
-            ' The CSV takes the list separator of the user's culture, here Turkish.
-            Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("tr-TR")
+    Public Sub Csv_FromFocus8BeforeAndAfterHesapla_HasElevenFieldsARow()
+        Using f = Open()
+            Run(f, "SpectraRawReader8", Temp("OC,OPS1,N 4000,E 5000,EL100,--durak", "OC,OPB1,N 3900,E 5100,EL0,--bn",
+                                             "BK,OPS1,BPB1,BS0.00000,BC0.00000", "LS,HI1.500,HR1.600",
+                                             "SS,OPS1,FPP1,AR100.00000,ZE100.00000,SD100.000,--bina"))
             Dim csv = IO.Path.GetTempFileName()
-            Run(f, "CSVWriter", csv)
+            Assert.Equal(0, MessageBoxesDuring(Sub() Run(f, "CSVWriter", csv)))
+            Assert.Equal(3, File.ReadAllLines(csv).Length)
+            f.ToolStripMenuItem1.PerformClick()
+            Assert.Equal(0, MessageBoxesDuring(Sub() Run(f, "CSVWriter", csv)))
             Dim sep = Globalization.CultureInfo.CurrentCulture.TextInfo.ListSeparator
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-            Dim lines = File.ReadAllLines(csv)
-            Assert.Equal(5, lines.Length)
-            Assert.StartsWith("Durulan Nokta" & sep & "Alet Yuksekligi", lines(0))
-            Assert.All(lines, Sub(l) Assert.Equal(11, l.Split({sep}, StringSplitOptions.None).Length))
+            Dim rows = File.ReadAllLines(csv).Select(Function(l) l.Split({sep}, StringSplitOptions.None)).ToArray()
+            Assert.Equal(3, rows.Length)
+            Assert.All(rows, Sub(r) Assert.Equal(11, r.Length))
+            Assert.Equal({4000, 5000, 99.9}, rows(1).Skip(8).Select(Function(v) CDbl(v)).ToArray())
+            Assert.Equal({3929.289, 4929.289, 99.9}, rows(2).Skip(8).Select(Function(v) CDbl(v)).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Ncn_IsWrittenFromComputedJob()
+        Using f = Job()
             f.ToolStripMenuItem4.PerformClick()
             Assert.Equal("P2|2139.68|2139.68|81.487", Row(f.PointsGridView, 3, 4))
             Dim ncn = IO.Path.GetTempFileName()
