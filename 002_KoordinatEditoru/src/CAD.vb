@@ -533,9 +533,9 @@ nextIand_nextJ:
 
             '/// Supertriangle Oluştur
             trimax = Math.Max(MyWorld.MaxPoint.X - MyWorld.MinPoint.X, MyWorld.MaxPoint.Y - MyWorld.MinPoint.Y)
-            Vertex(nvert + 1).x = MyWorld.CenPoint.X - 2 * trimax : Vertex(nvert + 1).y = MyWorld.CenPoint.Y - trimax
-            Vertex(nvert + 2).x = MyWorld.CenPoint.X : Vertex(nvert + 2).y = MyWorld.CenPoint.Y + 2 * trimax
-            Vertex(nvert + 3).x = MyWorld.CenPoint.X + 2 * trimax : Vertex(nvert + 3).y = MyWorld.CenPoint.Y - trimax
+            Vertex(nvert + 1).x = MyWorld.CenPoint.X - 20 * trimax : Vertex(nvert + 1).y = MyWorld.CenPoint.Y - 10 * trimax
+            Vertex(nvert + 2).x = MyWorld.CenPoint.X : Vertex(nvert + 2).y = MyWorld.CenPoint.Y + 20 * trimax
+            Vertex(nvert + 3).x = MyWorld.CenPoint.X + 20 * trimax : Vertex(nvert + 3).y = MyWorld.CenPoint.Y - 10 * trimax
             Triangle(1).vv0 = nvert + 1 : Triangle(1).vv1 = nvert + 2 : Triangle(1).vv2 = nvert + 3
             complete(1) = False
             Dim i, j, k As Integer

@@ -289,11 +289,12 @@ Public Class DataEnvironment
 
         With mDrawing
             ' The bounds are taken from mdlGeodesy.MyWorld, not from the points, so points lying
-            ' outside that range do not widen them.
-            .MinPoint = New CAD.Drawing.Point With {.X = mdlGeodesy.MyWorld.MinPoint.X, .Y = mdlGeodesy.MyWorld.MinPoint.Y, .Z = mdlGeodesy.MyWorld.MinPoint.Z}
+            ' outside that range do not widen them. MyWorld's X is the easting, so it becomes Y,
+            ' as the points' Y column does.
+            .MinPoint = New CAD.Drawing.Point With {.X = mdlGeodesy.MyWorld.MinPoint.Y, .Y = mdlGeodesy.MyWorld.MinPoint.X, .Z = mdlGeodesy.MyWorld.MinPoint.Z}
         End With
         With mDrawing
-            .MaxPoint = New CAD.Drawing.Point With {.X = mdlGeodesy.MyWorld.MaxPoint.X, .Y = mdlGeodesy.MyWorld.MaxPoint.Y, .Z = mdlGeodesy.MyWorld.MaxPoint.Z}
+            .MaxPoint = New CAD.Drawing.Point With {.X = mdlGeodesy.MyWorld.MaxPoint.Y, .Y = mdlGeodesy.MyWorld.MaxPoint.X, .Z = mdlGeodesy.MyWorld.MaxPoint.Z}
         End With
 
         Dim mrow As DataRow

@@ -94,6 +94,7 @@ Partial Class dlgPaftaIndex
         Me.PictureBox1.Location = New System.Drawing.Point(2, 1)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(782, 335)
+        Me.PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
         Me.PictureBox1.TabIndex = 1
         Me.PictureBox1.TabStop = False
         '

@@ -271,8 +271,9 @@ Public Class frmCAD
         GetPen = mypen
     End Function
 
-    Private Sub Form2_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
-        ' MyDevice keeps the picture box size that the wheel zoom uses for its centring offset.
+    Private Sub Form2_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize, PictureBox1.Resize
+        ' MyDevice keeps the picture box size that the wheel zoom uses for its centring offset,
+        ' also when the box is laid out after the form is resized.
         MyDevice.Height = PictureBox1.Height
         MyDevice.Width = PictureBox1.Width
     End Sub
@@ -318,6 +319,7 @@ Public Class frmCAD
             ' middle of the bottom edge with height 5. A Scale of 1000000 gives "1/1000000".
             MyDataEnvironment.NewText("PaftaYazi", MyOneMilyonPafta.Name, (MyOneMilyonPafta.ULPoint.X + MyOneMilyonPafta.URPoint.X) / 2, (MyOneMilyonPafta.ULPoint.Y + MyOneMilyonPafta.URPoint.Y) / 2, 10, 0)
             MyDataEnvironment.NewText("PaftaYazi", "1/" + MyOneMilyonPafta.Scale.ToString, (MyOneMilyonPafta.LLPoint.X + MyOneMilyonPafta.LRPoint.X) / 2, (MyOneMilyonPafta.LLPoint.Y + MyOneMilyonPafta.LRPoint.Y) / 2, 5, 0)
+            MyCAD.BuildPath(PictureBox1.Height, MyDataEnvironment.Ds)
             DrawPaths()
         End If
     End Sub

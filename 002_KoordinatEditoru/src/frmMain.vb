@@ -67,7 +67,7 @@ Public Class frmMain
             mSource = SideProjection(cmbKaynakDatum, cmbKaynakProjeksiyon, txtKaynakDOM)
             mTarget = SideProjection(cmbHedefDatum, cmbHedefProjeksiyon, txtHedefDOM)
             For Each mRow As DataGridViewRow In DataGridView1.Rows
-                If Not mRow.IsNewRow Then mPoints.Add(ToGeodeticPoint(mRow, mSource))
+                If Not mRow.IsNewRow AndAlso Convert.ToString(mRow.Cells(0).Value) <> "" Then mPoints.Add(ToGeodeticPoint(mRow, mSource))
             Next
         Catch ex As Exception
             ' One bad value stops the whole transformation, so no result is written.
@@ -78,6 +78,10 @@ Public Class frmMain
         Dim mResult As Collection = New DatumTransformation().TransformPoints(mPoints, mSource, mTarget, cmbKaynakSistem.Text & "-" & cmbHedefSistem.Text)
         Dim i As Integer = 0
         For Each Pt As GeodeticPoint In mResult
+            ' Rows without a No were skipped above and get no result.
+            While Convert.ToString(DataGridView1.Rows(i).Cells(0).Value) = ""
+                i += 1
+            End While
             With DataGridView1.Rows(i)
                 Select Case cmbHedefSistem.Text
                     Case "CAR"
@@ -120,7 +124,7 @@ Public Class frmMain
         MyDataEnvironment.NewLayer("NOKTA", Color.Yellow.ToArgb(), True)
         Try
             For Each mRow As DataGridViewRow In DataGridView1.Rows
-                If Not mRow.IsNewRow Then
+                If Not mRow.IsNewRow AndAlso Convert.ToString(mRow.Cells(0).Value) <> "" Then
                     MyDataEnvironment.NewPoint("NOKTA", Convert.ToString(mRow.Cells(0).Value), CDbl(CellText(mRow, 1)), CDbl(CellText(mRow, 2)), CDbl(CellText(mRow, 3)))
                 End If
             Next

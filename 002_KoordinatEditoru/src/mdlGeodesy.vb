@@ -67,17 +67,22 @@ Module mdlGeodesy
         Dim MinPointY As Double
         Dim MaxPointX As Double
         Dim MaxPointY As Double
+        Dim Seeded As Boolean = False
         ' Only tables 0 through Count - 3 are scanned, so the last two tables in the DataSet never
         ' affect the extents.
         For Myi = 0 To ds.Tables.Count - 3
             MyRows = ds.Tables(Myi).Select()
             If MyRows.Length > 0 Then
-                ' Column 1 holds X and column 2 holds Y. Both minimum and maximum are seeded from
-                ' the first row, so no sentinel value is needed.
-                MinPointY = ds.Tables(Myi).Rows(0)(2)
-                MinPointX = ds.Tables(Myi).Rows(0)(1)
-                MaxPointY = ds.Tables(Myi).Rows(0)(2)
-                MaxPointX = ds.Tables(Myi).Rows(0)(1)
+                ' Column 1 holds X and column 2 holds Y. Both minimum and maximum are seeded once,
+                ' from the first row of the first table with rows, so no sentinel value is needed
+                ' and every scanned table counts.
+                If Not Seeded Then
+                    MinPointY = ds.Tables(Myi).Rows(0)(2)
+                    MinPointX = ds.Tables(Myi).Rows(0)(1)
+                    MaxPointY = ds.Tables(Myi).Rows(0)(2)
+                    MaxPointX = ds.Tables(Myi).Rows(0)(1)
+                    Seeded = True
+                End If
                 For Each MyRow In MyRows
                     If CDbl(MyRow(2)) < MinPointY Then MinPointY = MyRow(2)
                     If CDbl(MyRow(2)) > MaxPointY Then MaxPointY = MyRow(2)

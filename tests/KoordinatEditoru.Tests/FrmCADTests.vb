@@ -4,12 +4,17 @@ Public Class FrmCADTests
     ' Four hull corners and two inside points: a Delaunay triangulation has 2n - 2 - h = 6 triangles.
     Private ReadOnly Pts As Double(,) = {{4000, 500, 10}, {4000, 600, 12}, {4100, 600, 14}, {4100, 500, 11}, {4030, 540, 20}, {4070, 560, 25}}
 
-    Private Function Open() As frmCAD
+    ' Five points as typed in frmMain (X northing, Y easting) whose hull triangle P2-P4-P5 has a
+    ' circumcircle reaching far outside them.
+    Private ReadOnly Wide As Double(,) = {{4402282.458, 544805.218, 0}, {4407352.388, 521410.629, 0}, {4438793.998, 486495.753, 0}, {4374904.439, 579922.52, 0}, {4420328.524, 471738.275, 0}}
+
+    Private Function Open(Optional ByVal points As Double(,) = Nothing) As frmCAD
+        points = If(points, Pts)
         MyGeodesy.LoadProjectionXML(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Resources", "Projections.xml"))
         MyDataEnvironment.Clear()
         MyDataEnvironment.NewLayer("NOKTA", Color.Yellow.ToArgb, True)
-        For i = 0 To Pts.GetUpperBound(0)
-            MyDataEnvironment.NewPoint("NOKTA", (i + 1).ToString, Pts(i, 0), Pts(i, 1), Pts(i, 2))
+        For i = 0 To points.GetUpperBound(0)
+            MyDataEnvironment.NewPoint("NOKTA", (i + 1).ToString, points(i, 0), points(i, 1), points(i, 2))
         Next
         MyDataEnvironment.Ds.AcceptChanges()
         MyWorld = WorldExtrem(MyDataEnvironment.Ds)
@@ -23,6 +28,7 @@ Public Class FrmCADTests
     <Fact>
     Public Sub Redraw_BuildsLayerPathsInsideThePictureBox()
         Using f = Open()
+            MyDataEnvironment.NewText("NOKTA", "T", 4050, 550, 10, 0)
             MyWorld = New CAD.World
             f.RedrawToolStripMenuItem.PerformClick()
             Assert.Equal(500, MyWorld.MinPoint.X)
@@ -45,6 +51,7 @@ Public Class FrmCADTests
                 Application.DoEvents()
             End While
             Assert.True(MyLayerPath(0).PointCount > 6)
+            Assert.Equal(f.PictureBox1.Size, New Size(MyDevice.Width, MyDevice.Height))
             Assert.True(f.ToolStripContainer2.ContentPanel.Top >= f.ToolStrip1.Bottom)
             Assert.Equal(f.ToolStripButton1.Bounds.Right, f.ZoomInButton.Bounds.Left)
         End Using
@@ -95,18 +102,18 @@ Public Class FrmCADTests
 
     <Fact>
     Public Sub Ucgenle_FillsTriangleTableWithDelaunayTriangles()
-        Using f = Open()
+        Using f = Open(Wide)
             f.UcgenleToolStripMenuItem.PerformClick()
             Dim rows = MyDataEnvironment.Ds.Tables("Triangle").Rows
-            Assert.Equal(6, rows.Count)
+            Assert.Equal(4, rows.Count)
             For Each r As DataRow In rows
                 Dim ax = CDbl(r("X1")), ay = CDbl(r("Y1")), bx = CDbl(r("X2")), by = CDbl(r("Y2")), cx = CDbl(r("X3")), cy = CDbl(r("Y3"))
                 Dim d = 2 * (ax * (by - cy) + bx * (cy - ay) + cx * (ay - by))
                 Dim ux = ((ax ^ 2 + ay ^ 2) * (by - cy) + (bx ^ 2 + by ^ 2) * (cy - ay) + (cx ^ 2 + cy ^ 2) * (ay - by)) / d
                 Dim uy = ((ax ^ 2 + ay ^ 2) * (cx - bx) + (bx ^ 2 + by ^ 2) * (ax - cx) + (cx ^ 2 + cy ^ 2) * (bx - ax)) / d
                 Dim r2 = (ax - ux) ^ 2 + (ay - uy) ^ 2
-                For i = 0 To Pts.GetUpperBound(0)
-                    Assert.True((Pts(i, 0) - ux) ^ 2 + (Pts(i, 1) - uy) ^ 2 >= r2 - 0.000001)
+                For i = 0 To Wide.GetUpperBound(0)
+                    Assert.True((Wide(i, 0) - ux) ^ 2 + (Wide(i, 1) - uy) ^ 2 >= r2 * (1 - 0.000000001))
                 Next
                 Assert.Equal("Ucgen", r("Layer"))
             Next
@@ -122,9 +129,14 @@ Public Class FrmCADTests
             For Each answer In {"Cancel", "OK"}
                 WhenShown(Of dlgLayer)(Sub(d)
                                            CType(d.DataGridView1.DataSource, DataTable).Rows(0)("Color") = Color.Red.ToArgb
+                                           ' Down on the last row, as a user does after typing a colour.
+                                           d.DataGridView1.CurrentCell = d.DataGridView1.Rows(0).Cells(1)
+                                           GetType(DataGridView).GetMethod("ProcessDataGridViewKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(d.DataGridView1, {New KeyEventArgs(Keys.Down)})
                                            If answer = "OK" Then d.OK_Button.PerformClick() Else d.Cancel_Button.PerformClick()
                                        End Sub)
                 f.TabakalarToolStripMenuItem.PerformClick()
+                Assert.Equal(1, MyDataEnvironment.Ds.Tables("Layer").Rows.Count)
+                f.Refresh()
                 Assert.Equal(If(answer = "OK", Color.Red.ToArgb, before), CInt(layer("Color")))
             Next
         End Using
@@ -142,6 +154,7 @@ Public Class FrmCADTests
                                        d.OK_Button.PerformClick()
                                    End Sub)
             f.StandartPaftaAcToolStripMenuItem.PerformClick()
+            Assert.True(MyLayerPath(1).PointCount >= 4)
             Assert.Equal(1, refused)
             Assert.True(stillOpen)
             Dim sheet = New MapSheet("N24-a-13-b-2-c", MyGeodesy.Datums(1))
@@ -165,6 +178,7 @@ Public Class FrmCADTests
             Assert.Equal(6, lines.Count(Function(l) l = "POINT"))
             Assert.Equal(6, lines.Count(Function(l) l = "TEXT"))
             Assert.Equal("EOF", lines.Last(Function(l) l.Trim <> "").Trim)
+            Assert.Equal({" 10", "500"}, lines.Skip(Array.IndexOf(lines, "$EXTMIN") + 1).Take(2).ToArray())
             MyDataEnvironment.Ds.WriteXml(de)
             Dim back As New DataSet
             back.ReadXml(de)
@@ -178,7 +192,8 @@ Public Class FrmCADTests
         Using d As New dlgPaftaIndex
             d.Show()
             Assert.Equal(New Size(782, 335), d.PictureBox1.Image.Size)
-            Mouse(d.PictureBox1, "MouseDown", MouseButtons.Left, 300, 100)
+            Mouse(d.PictureBox1, "MouseDown", MouseButtons.Left, 300, 95)
+            Assert.Equal("Enlem: 40° 45' 0""", d.Label1.Text)
             Assert.Contains("Dilim No: 36", d.Label3.Text)
             Assert.EndsWith("D.O.M.: 33", d.Label3.Text)
             Assert.Equal("3° D.O.M.: 33", d.Label4.Text)

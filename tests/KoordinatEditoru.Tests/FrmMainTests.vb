@@ -13,12 +13,15 @@ Public Class FrmMainTests
             Assert.Equal({"ITRF96", "WGS84", "ED50"}, f.cmbHedefDatum.Items.Cast(Of String).ToArray())
             Assert.Equal("TM 3 Derece", f.cmbKaynakProjeksiyon.Text)
             f.DataGridView1.Rows.Add("1", "40 10 20", "30 0 0", "100")
+            ' An empty row, as Mono leaves one where the user clicked into the new row.
+            f.DataGridView1.Rows.Add()
             f.DataGridView1.Rows.Add("2", "39.5", "31.5", "50")
-            f.btnDonustur.PerformClick()
+            Assert.Equal(0, MessageBoxesDuring(Sub() f.btnDonustur.PerformClick()))
             Dim row = f.DataGridView1.Rows(0)
             Assert.Equal((500000).ToString("N3"), row.Cells(5).Value)
             Assert.Equal(4448651.947, CDbl(row.Cells(4).Value), 2)
-            Assert.True(CDbl(f.DataGridView1.Rows(1).Cells(5).Value) > 600000)
+            Assert.Null(f.DataGridView1.Rows(1).Cells(5).Value)
+            Assert.True(CDbl(f.DataGridView1.Rows(2).Cells(5).Value) > 600000)
             For i = 1 To 3
                 row.Cells(i).Value = CDbl(row.Cells(i + 3).Value).ToString()
             Next
@@ -61,8 +64,9 @@ Public Class FrmMainTests
     Public Sub GrafikGorunum_FillsTablesAndOpensFrmCAD()
         Using f = Open("PRO", "GEO")
             f.DataGridView1.Rows.Add("A", "4400000", "500000", "10")
+            f.DataGridView1.Rows.Add()
             f.DataGridView1.Rows.Add("B", "4400300", "500800", "12")
-            f.btnGrafik.PerformClick()
+            Assert.Equal(0, MessageBoxesDuring(Sub() f.btnGrafik.PerformClick()))
             Assert.Equal(2, MyDataEnvironment.Ds.Tables("Point").Rows.Count)
             Assert.Equal("NOKTA", MyDataEnvironment.Ds.Tables("Layer").Rows(0)("Name"))
             Assert.Equal(500000, MyWorld.MinPoint.X)
