@@ -216,18 +216,21 @@ Public Class Geodesy
         ''New GeodeticPoint() from (datum, latitude, longitude, elipsoidal height, geoid ondulation)
         Public Sub New(ByVal objDatum As Datum, ByVal strB As String, ByVal strL As String, ByVal dblElipsoidalHeight As Double, ByVal dblGeoidOndulation As Double)
             RefDatum = objDatum
-            ' Text is split on single spaces. Example: "39 55 30" = 39 + 55 / 60 + 30 / 3600 =
+            ' Text is split on spaces. Example: "39 55 30" = 39 + 55 / 60 + 30 / 3600 =
             ' 39.925 degrees. With fewer than three parts the index fails, and the catch reads the
-            ' first part of each string as decimal degrees, for both angles together. A first part
+            ' first part of that string as decimal degrees, for each angle on its own. A first part
             ' that is not a number throws from the catch.
-            Dim aB() As String = strB.Trim.Split(" "c)
-            Dim aL() As String = strL.Trim.Split(" "c)
+            Dim aB() As String = strB.Trim.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+            Dim aL() As String = strL.Trim.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
 
             Try
                 Latitude = (CDbl(aB(0)) + CDbl(aB(1)) / 60 + CDbl(aB(2)) / 3600) / Rho 'to radians
-                Longitude = (CDbl(aL(0)) + CDbl(aL(1)) / 60 + CDbl(aL(2)) / 3600) / Rho 'to radians
             Catch
                 Latitude = CDbl(aB(0)) / Rho 'to radians
+            End Try
+            Try
+                Longitude = (CDbl(aL(0)) + CDbl(aL(1)) / 60 + CDbl(aL(2)) / 3600) / Rho 'to radians
+            Catch
                 Longitude = CDbl(aL(0)) / Rho 'to radians
             End Try
 
@@ -237,13 +240,16 @@ Public Class Geodesy
         'Geographic - "derece dakika saniye" text
         ''New GeodeticPoint() from (latitude, longitude, elipsoidal height, geoid ondulation)
         Public Sub New(ByVal strB As String, ByVal strL As String, ByVal dblElipsoidalHeight As Double, ByVal dblGeoidOndulation As Double)
-            Dim aB() As String = strB.Trim.Split(" "c)
-            Dim aL() As String = strL.Trim.Split(" "c)
+            Dim aB() As String = strB.Trim.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+            Dim aL() As String = strL.Trim.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
             Try
                 Latitude = (CDbl(aB(0)) + CDbl(aB(1)) / 60 + CDbl(aB(2)) / 3600) / Rho 'to radians
-                Longitude = (CDbl(aL(0)) + CDbl(aL(1)) / 60 + CDbl(aL(2)) / 3600) / Rho 'to radians
             Catch
                 Latitude = CDbl(aB(0)) / Rho 'to radians
+            End Try
+            Try
+                Longitude = (CDbl(aL(0)) + CDbl(aL(1)) / 60 + CDbl(aL(2)) / 3600) / Rho 'to radians
+            Catch
                 Longitude = CDbl(aL(0)) / Rho 'to radians
             End Try
             ElipsoidalHeight = dblElipsoidalHeight
@@ -297,46 +303,50 @@ Public Class Geodesy
 
         'Returns Latitude as Degrees|Minutes|Seconds
         Public Function BToDMS() As String
-            Dim dblSaniye As Double = BToDerece()
+            Dim dblSaniye As Double = Math.Abs(BToDerece())
+            Dim strIsaret As String = If(Latitude < 0, "-", "")
             Dim S As Double = Frac(Frac(dblSaniye) * 60) * 60
             ' N5 can round seconds such as 59.999996 up to 60.00000. Then the minute is raised by
             ' one and 0 seconds are printed, and a minute of 60 carries into the degree. Example:
             ' 30.2499999999 degrees gives 30 15 0.00000 instead of 30 14 60.00000, and
             ' 29.9999999999 gives 30 00 0.00000. Right pads the minutes to two digits, so 5 becomes 05.
             If S.ToString(strDMSSaniyeFormat).StartsWith("60") Then
-                Return Int(dblSaniye + 1 / 120).ToString & " " & Microsoft.VisualBasic.Right("0" & (Int(Frac(dblSaniye) * 60 + 1) Mod 60).ToString, 2) & " " & (0).ToString(strDMSSaniyeFormat)
+                Return strIsaret & Int(dblSaniye + 1 / 120).ToString & " " & Microsoft.VisualBasic.Right("0" & (Int(Frac(dblSaniye) * 60 + 1) Mod 60).ToString, 2) & " " & (0).ToString(strDMSSaniyeFormat)
             Else
-                Return Int(dblSaniye).ToString & " " & Microsoft.VisualBasic.Right("0" & Int(Frac(dblSaniye) * 60).ToString, 2) & " " & (Frac(Frac(dblSaniye) * 60) * 60).ToString(strDMSSaniyeFormat)
+                Return strIsaret & Int(dblSaniye).ToString & " " & Microsoft.VisualBasic.Right("0" & Int(Frac(dblSaniye) * 60).ToString, 2) & " " & (Frac(Frac(dblSaniye) * 60) * 60).ToString(strDMSSaniyeFormat)
             End If
         End Function
         'Returns Longitude as Degrees|Minutes|Seconds
         Public Function LToDMS() As String
-            Dim dblSaniye As Double = LToDerece()
+            Dim dblSaniye As Double = Math.Abs(LToDerece())
+            Dim strIsaret As String = If(Longitude < 0, "-", "")
             Dim S As Double = Frac(Frac(dblSaniye) * 60) * 60
             If S.ToString(strDMSSaniyeFormat).StartsWith("60") Then
-                Return Int(dblSaniye + 1 / 120).ToString & " " & Microsoft.VisualBasic.Right("0" & (Int(Frac(dblSaniye) * 60 + 1) Mod 60).ToString, 2) & " " & (0).ToString(strDMSSaniyeFormat)
+                Return strIsaret & Int(dblSaniye + 1 / 120).ToString & " " & Microsoft.VisualBasic.Right("0" & (Int(Frac(dblSaniye) * 60 + 1) Mod 60).ToString, 2) & " " & (0).ToString(strDMSSaniyeFormat)
             Else
-                Return Int(dblSaniye).ToString & " " & Microsoft.VisualBasic.Right("0" & Int(Frac(dblSaniye) * 60).ToString, 2) & " " & (Frac(Frac(dblSaniye) * 60) * 60).ToString(strDMSSaniyeFormat)
+                Return strIsaret & Int(dblSaniye).ToString & " " & Microsoft.VisualBasic.Right("0" & Int(Frac(dblSaniye) * 60).ToString, 2) & " " & (Frac(Frac(dblSaniye) * 60) * 60).ToString(strDMSSaniyeFormat)
             End If
         End Function
         'Returns Latitude as Degrees° Minutes' Seconds"
         Public Function BToDMS(ByVal mSymbol As Boolean, Optional ByVal mstrDMSSaniyeFormat As String = "N5") As String
-            Dim dblSaniye As Double = BToDerece()
+            Dim dblSaniye As Double = Math.Abs(BToDerece())
+            Dim strIsaret As String = If(Latitude < 0, "-", "")
             Dim S As Double = Frac(Frac(dblSaniye) * 60) * 60
-            If S.ToString(strDMSSaniyeFormat).StartsWith("60") Then
-                Return Int(dblSaniye + 1 / 120).ToString & "° " & Microsoft.VisualBasic.Right("0" & (Int(Frac(dblSaniye) * 60 + 1) Mod 60).ToString, 2) & "' " & (0).ToString(mstrDMSSaniyeFormat) & """"
+            If S.ToString(mstrDMSSaniyeFormat).StartsWith("60") Then
+                Return strIsaret & Int(dblSaniye + 1 / 120).ToString & "° " & Microsoft.VisualBasic.Right("0" & (Int(Frac(dblSaniye) * 60 + 1) Mod 60).ToString, 2) & "' " & (0).ToString(mstrDMSSaniyeFormat) & """"
             Else
-                Return Int(dblSaniye).ToString & "° " & Microsoft.VisualBasic.Right("0" & Int(Frac(dblSaniye) * 60).ToString, 2) & "' " & (Frac(Frac(dblSaniye) * 60) * 60).ToString(mstrDMSSaniyeFormat) & """"
+                Return strIsaret & Int(dblSaniye).ToString & "° " & Microsoft.VisualBasic.Right("0" & Int(Frac(dblSaniye) * 60).ToString, 2) & "' " & (Frac(Frac(dblSaniye) * 60) * 60).ToString(mstrDMSSaniyeFormat) & """"
             End If
         End Function
         'Returns Longitude as Degrees° Minutes' Seconds"
         Public Function LToDMS(ByVal mSymbol As Boolean, Optional ByVal mstrDMSSaniyeFormat As String = "N5") As String
-            Dim dblSaniye As Double = LToDerece()
+            Dim dblSaniye As Double = Math.Abs(LToDerece())
+            Dim strIsaret As String = If(Longitude < 0, "-", "")
             Dim S As Double = Frac(Frac(dblSaniye) * 60) * 60
-            If S.ToString(strDMSSaniyeFormat).StartsWith("60") Then
-                Return Int(dblSaniye + 1 / 120).ToString & "° " & Microsoft.VisualBasic.Right("0" & (Int(Frac(dblSaniye) * 60 + 1) Mod 60).ToString, 2) & "' " & (0).ToString(mstrDMSSaniyeFormat) & """"
+            If S.ToString(mstrDMSSaniyeFormat).StartsWith("60") Then
+                Return strIsaret & Int(dblSaniye + 1 / 120).ToString & "° " & Microsoft.VisualBasic.Right("0" & (Int(Frac(dblSaniye) * 60 + 1) Mod 60).ToString, 2) & "' " & (0).ToString(mstrDMSSaniyeFormat) & """"
             Else
-                Return Int(dblSaniye).ToString & "° " & Microsoft.VisualBasic.Right("0" & Int(Frac(dblSaniye) * 60).ToString, 2) & "' " & (Frac(Frac(dblSaniye) * 60) * 60).ToString(mstrDMSSaniyeFormat) & """"
+                Return strIsaret & Int(dblSaniye).ToString & "° " & Microsoft.VisualBasic.Right("0" & Int(Frac(dblSaniye) * 60).ToString, 2) & "' " & (Frac(Frac(dblSaniye) * 60) * 60).ToString(mstrDMSSaniyeFormat) & """"
             End If
         End Function
         'Returns Latitude as Degrees
@@ -349,11 +359,11 @@ Public Class Geodesy
         End Function
         'Returns Latitude as Radian
         Public Function BToRadian() As Double
-            Return Latitude / Rho
+            Return Latitude
         End Function
         'Returns Longitude as Radian
         Public Function LToRadian() As Double
-            Return Longitude / Rho
+            Return Longitude
         End Function
         Private Function Frac(ByVal Value As Double) As Double
             ' Int rounds down, so Frac of a negative value is 1 minus its fractional part:
@@ -552,7 +562,7 @@ Public Class Geodesy
             ' Points are changed in place, so the caller's source collection receives the
             ' geographic values.
             For Each Pt As GeodeticPoint In Points
-                dN = Pt.Northing
+                dN = Pt.Northing - Projection.FalseNorthing
                 dE = Pt.Easting
 
                 ' dN (1 + n) / (K a) reverses the forward arc formula. Each of the next three
@@ -589,7 +599,7 @@ Public Class Geodesy
                 ' The latitude correction is in arc-seconds and 206264.806 turns it into radians.
                 ' Longitude is built in arc-seconds including the origin meridian, then divided by
                 ' 3600 into degrees and by Rho into radians.
-                Pt.Latitude = Bg - (D11 * ((dE - E) * (10 ^ -6)) ^ 2 - D9 * ((dE - E) * (10 ^ -6)) ^ 4 - D7) / 206264.80624709636
+                Pt.Latitude = Bg - (D11 * ((dE - E) * (10 ^ -6)) ^ 2 - D9 * ((dE - E) * (10 ^ -6)) ^ 4 + D7) / 206264.80624709636
                 Pt.Longitude = (D10 * ((dE - E) * (10 ^ -6)) - D8 * ((dE - E) * (10 ^ -6)) ^ 3 + D6 + (Projection.OriginLongitude * 3600)) / 3600 / Rho
 
 
@@ -775,7 +785,7 @@ Public Class Geodesy
 
 
                 '13. ADIM: KUZEY KORDINATI SON ADIM
-                Pt.Northing = dN + D4 * (dK * 10 ^ -4) ^ 2 + D5 * (dK * 10 ^ -4) ^ 4 + D6 * D7
+                Pt.Northing = Projection.FalseNorthing + dN + D4 * (dK * 10 ^ -4) ^ 2 + D5 * (dK * 10 ^ -4) ^ 4 + D6 * D7
 
 
                 ' Orthometric height is ellipsoidal height minus the undulation interpolated at

@@ -74,7 +74,7 @@ Public Class HelmertTransformation
         parTrans.b = SI(3)
         ' Example: a = 0.6 and b = 0.8 give a scale of 1.0 and a rotation of about 0.927 rad.
         parTrans.ScaleFactor = Math.Sqrt((parTrans.a ^ 2) + (parTrans.b ^ 2))
-        parTrans.Rotation = Math.Atan(parTrans.b / parTrans.a)
+        parTrans.Rotation = Math.Atan2(parTrans.b, parTrans.a)
 
         Dim RMSError As Double = 0
         Dim mpntTransformedPoints As New Collection

@@ -48,6 +48,12 @@ Public Class GeodesyTests
         Dim back As GeodeticPoint = t.TransformPoints(One(New GeodeticPoint(tm3, 4429529.03, 500000, 0)), tm3, tm3, "PRO-PRO")(1)
         Assert.Equal(4429529.03, back.Northing, 3)
         Assert.Equal(500000, back.Easting, 3)
+        ' A false northing is added going out and taken off coming back.
+        Dim north As New Projection(tm3.Id, tm3.Adi, tm3.RefDatum, tm3.FalseEasting, 1000000, tm3.ScaleFactor, 30)
+        pro = t.TransformPoints(One(New GeodeticPoint(40, 30, 0, 0)), north, north, "GEO-PRO")(1)
+        Assert.Equal(5429529.03, pro.Northing, 2)
+        Dim geo As GeodeticPoint = t.TransformPoints(One(New GeodeticPoint(north, 5429529.03, 500000, 0)), north, north, "PRO-GEO")(1)
+        Assert.Equal(40, geo.BToDerece, 7)
     End Sub
 
     <Fact>
@@ -87,9 +93,16 @@ Public Class GeodesyTests
     Public Sub GeodeticPoint_ReadsAndWritesDMS()
         Dim p As New GeodeticPoint("39 55 30", "32 5 6", 0, 0)
         Assert.Equal(39.925, p.BToDerece, 12)
+        Assert.Equal(39.925 * Math.PI / 180, p.BToRadian, 12)
         Assert.Equal("39 55 " & (30).ToString("N5"), p.BToDMS())
         Assert.Equal("32 05 " & (6).ToString("N5"), p.LToDMS())
         Assert.Equal("39° 55' 30""", p.BToDMS(True, "N0"))
+        ' South and west angles keep their sign on the degree only.
+        Dim sw As New GeodeticPoint(-39.925, -32.085, 0, 0)
+        Assert.Equal("-39 55 " & (30).ToString("N5"), sw.BToDMS())
+        Assert.Equal("-32° 05' 6""", sw.LToDMS(True, "N0"))
+        ' Seconds are carried in the caller's format.
+        Assert.Equal("39° 56' 0""", New GeodeticPoint(39 + 55 / 60 + 59.6 / 3600, 0, 0, 0).BToDMS(True, "N0"))
         ' Seconds that round to 60 carry into the minute.
         Dim r As New GeodeticPoint(30.2499999999, 30.2499999999, 0, 0)
         Assert.Equal("30 15 " & (0).ToString("N5"), r.BToDMS())
