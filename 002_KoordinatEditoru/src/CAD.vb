@@ -19,8 +19,10 @@ Public Class CAD
             Dim TextPos As PointF
             Dim TrianglePoints() As PointF
             Dim T1 As PointF, T2 As PointF, T3 As PointF
+            Dim LabelFamily As New FontFamily("Arial")
 
             For LayerIndex As Short = 0 To MyDataEnvironment.Ds.Tables("Layer").Rows.Count - 1
+                If MyLayerPath(LayerIndex) IsNot Nothing Then MyLayerPath(LayerIndex).Dispose()
                 MyLayerPath(LayerIndex) = New GraphicsPath
                 MyLayerPath(LayerIndex).Reset()
                 LayerName = CStr(MyDataEnvironment.Ds.Tables("Layer").Rows(LayerIndex)("Name"))
@@ -35,7 +37,7 @@ Public Class CAD
                             PointPos = New Drawing.Point(CDbl(PointRow(2)), CDbl(PointRow(1))).ToScreenF
                             ' A near-zero rectangle marks the point as a figure in the path.
                             MyLayerPath(LayerIndex).AddRectangle(New RectangleF(PointPos.X, PointPos.Y, 0.00002F, 0.00002F))
-                            MyLayerPath(LayerIndex).AddString(PointRow(0).ToString, New FontFamily("Arial"), 0, 10, PointPos, StringFormat.GenericTypographic)
+                            MyLayerPath(LayerIndex).AddString(PointRow(0).ToString, LabelFamily, 0, 10, PointPos, StringFormat.GenericTypographic)
                         Next
                     End If
                     If Not IsNothing(DataEnvironment.Tables("Line")) Then
@@ -57,7 +59,7 @@ Public Class CAD
                     If Not IsNothing(DataEnvironment.Tables("Text")) Then
                         For Each TextRow As DataRow In DataEnvironment.Tables("Text").Select("Layer='" & Replace(LayerName, "'", "''") & "'")
                             TextPos = New Drawing.Point(CDbl(TextRow(2)), CDbl(TextRow(1))).ToScreenF
-                            MyLayerPath(LayerIndex).AddString(TextRow(0).ToString, New FontFamily("Arial"), 0, 10, TextPos, StringFormat.GenericDefault)
+                            MyLayerPath(LayerIndex).AddString(TextRow(0).ToString, LabelFamily, 0, 10, TextPos, StringFormat.GenericDefault)
                         Next
                     End If
                     If Not IsNothing(DataEnvironment.Tables("Triangle")) Then
@@ -73,6 +75,7 @@ Public Class CAD
                     End If
                 End If
             Next
+            LabelFamily.Dispose()
         End If
     End Sub
 
@@ -177,9 +180,9 @@ Public Class CAD
 
             j = 1
             Do While j <= 10
-                ' Level j gets a base of j * 250 / 11, about 22.7 per step, plus up to 30 at
-                ' random.
-                h(j) = 30 * Rnd() + j * (zhigh - zlow) / 11
+                ' Level j gets a base of j * 250 / 11, about 22.7 per step, plus less than one
+                ' step at random, so the levels stay ascending.
+                h(j) = (zhigh - zlow) / 11 * Rnd() + j * (zhigh - zlow) / 11
                 j = j + 1
             Loop
 
@@ -268,7 +271,7 @@ Public Class CAD
 
             temp1 = 0
             ' An empty grid, no levels or levels that are not strictly ascending raise a message
-            ' box.
+            ' box, and nothing is drawn.
             If ((iub <= 0) Or (jub <= 0)) Then temp1 = -1
             If (nc <= 0) Then temp1 = -1
 
@@ -277,6 +280,7 @@ Public Class CAD
             Next k
             If (temp1 <> 0) Then
                 MsgBox("Error in input parameters", MsgBoxStyle.Critical)
+                Exit Sub
             End If
 
             For j = (jub - 1) To 0 Step -1
@@ -427,8 +431,8 @@ Public Class CAD
 
                             End Select
 
-                            ' Only cases 2 to 9 are handed to AddLine.
-                            If ((case_value > 1) And (case_value < 10)) Then
+                            ' Cases 1 to 9 are handed to AddLine.
+                            If ((case_value > 0) And (case_value < 10)) Then
                                 AddLine(New Drawing.Point(x1, y1), New Drawing.Point(x2, y2))
                             End If
                         Next m
@@ -446,11 +450,9 @@ nextIand_nextJ:
         Public Sub AddLine(Point1 As Drawing.Point, Point2 As Drawing.Point)
             If IsNothing(MyDataEnvironment.Ds.Tables("Cizgi")) Then Exit Sub
             Dim P As System.Drawing.PointF, P1 As System.Drawing.PointF
-            For Each MyLine As DataRow In MyDataEnvironment.Ds.Tables("Cizgi").Select
-                P = Point1.ToScreenF
-                P1 = Point2.ToScreenF
-                MyLinePath.AddLine(P.X, P.Y, P1.X, P1.Y)
-            Next
+            P = Point1.ToScreenF
+            P1 = Point2.ToScreenF
+            MyLinePath.AddLine(P.X, P.Y, P1.X, P1.Y)
         End Sub
     End Class
     Public Class Delaunay
@@ -682,8 +684,7 @@ nextIand_nextJ:
                 Dim d(0 To MyPoints.Length - 1) As Double
                 Dim Sum1 As Double
                 Dim Sum2 As Double
-                ' The counter is a Byte, so MyPoints may hold at most 256 entries.
-                For i As Byte = 0 To MyPoints.Length - 1
+                For i As Integer = 0 To MyPoints.Length - 1
                     ' The tiny added distance keeps a neighbour at the very same spot from
                     ' dividing by zero. Its weight then dwarfs the others, so Z becomes that
                     ' neighbour's height.

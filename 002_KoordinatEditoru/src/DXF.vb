@@ -7,12 +7,13 @@ Public Class DXF
                 objSW.WriteLine(DXFHeader(mDrawing))
 
                 ' The header leaves the TABLES section open after the LTYPE table, so the layer
-                ' table must come next; DXFLayers closes TABLES.
-                If mDrawing.Layers.Count > 0 Then objSW.WriteLine(DXFLayers(mDrawing.Layers))
+                ' table must come next, even when empty; DXFLayers closes TABLES.
+                objSW.WriteLine(DXFLayers(mDrawing.Layers))
 
-                ' Points must be written before texts and lines: DXFPoints opens the ENTITIES
-                ' section that DXFTexts and DXFLines continue, and DXFFooter closes it.
-                If mDrawing.Points.Count > 0 Then objSW.WriteLine(DXFPoints(mDrawing.Points))
+                ' Points must be written before texts and lines, even when there are none:
+                ' DXFPoints opens the ENTITIES section that DXFTexts and DXFLines continue, and
+                ' DXFFooter closes it.
+                objSW.WriteLine(DXFPoints(mDrawing.Points))
                 If mDrawing.Texts.Count > 0 Then objSW.WriteLine(DXFTexts(mDrawing.Texts))
                 If mDrawing.Lines.Count > 0 Then objSW.WriteLine(DXFLines(mDrawing.Lines))
 
@@ -38,31 +39,31 @@ Public Class DXF
         strHeader &= " 10" & vbCrLf
         ' The drawing's Y goes under group 10 and X under group 20, so Y becomes the CAD
         ' horizontal axis. Every coordinate pair in this class is written in this order.
-        strHeader &= mDrawing.MinPoint.Y.ToString & vbCrLf
+        strHeader &= mDrawing.MinPoint.Y.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
         strHeader &= " 20" & vbCrLf
-        strHeader &= mDrawing.MinPoint.X.ToString & vbCrLf
+        strHeader &= mDrawing.MinPoint.X.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
         strHeader &= " 30" & vbCrLf
-        strHeader &= mDrawing.MinPoint.Z.ToString & vbCrLf
+        strHeader &= mDrawing.MinPoint.Z.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
         strHeader &= "  9" & vbCrLf
         strHeader &= "$EXTMAX" & vbCrLf
         strHeader &= " 10" & vbCrLf
-        strHeader &= mDrawing.MaxPoint.Y.ToString & vbCrLf
+        strHeader &= mDrawing.MaxPoint.Y.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
         strHeader &= " 20" & vbCrLf
-        strHeader &= mDrawing.MaxPoint.X.ToString & vbCrLf
+        strHeader &= mDrawing.MaxPoint.X.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
         strHeader &= " 30" & vbCrLf
-        strHeader &= mDrawing.MaxPoint.Z.ToString & vbCrLf
+        strHeader &= mDrawing.MaxPoint.Z.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
         strHeader &= "  9" & vbCrLf
         strHeader &= "$LIMMIN" & vbCrLf
         strHeader &= " 10" & vbCrLf
-        strHeader &= mDrawing.MinPoint.Y.ToString & vbCrLf
+        strHeader &= mDrawing.MinPoint.Y.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
         strHeader &= " 20" & vbCrLf
-        strHeader &= mDrawing.MinPoint.X.ToString & vbCrLf
+        strHeader &= mDrawing.MinPoint.X.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
         strHeader &= "  9" & vbCrLf
         strHeader &= "$LIMMAX" & vbCrLf
         strHeader &= " 10" & vbCrLf
-        strHeader &= mDrawing.MaxPoint.Y.ToString & vbCrLf
+        strHeader &= mDrawing.MaxPoint.Y.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
         strHeader &= " 20" & vbCrLf
-        strHeader &= mDrawing.MaxPoint.X.ToString & vbCrLf
+        strHeader &= mDrawing.MaxPoint.X.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
         strHeader &= " 0" & vbCrLf
         strHeader &= "ENDSEC" & vbCrLf
         strHeader &= "  0" & vbCrLf
@@ -231,11 +232,11 @@ Public Class DXF
             strAll &= "  8" & vbCrLf
             strAll &= oPoint.Tabaka.Adi & vbCrLf
             strAll &= " 10" & vbCrLf
-            strAll &= oPoint.Y.ToString & vbCrLf
+            strAll &= oPoint.Y.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
             strAll &= " 20" & vbCrLf
-            strAll &= oPoint.X.ToString & vbCrLf
+            strAll &= oPoint.X.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
             strAll &= " 30" & vbCrLf
-            strAll &= oPoint.Z.ToString & vbCrLf
+            strAll &= oPoint.Z.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
             strAll &= "  0" & vbCrLf
         Next
 
@@ -250,11 +251,11 @@ Public Class DXF
             sAll &= "  8" & vbCrLf
             sAll &= oText.Tabaka.Adi & vbCrLf
             sAll &= " 10" & vbCrLf
-            sAll &= oText.P1.Y.ToString & vbCrLf
+            sAll &= oText.P1.Y.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
             sAll &= " 20" & vbCrLf
-            sAll &= oText.P1.X.ToString & vbCrLf
+            sAll &= oText.P1.X.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
             sAll &= " 30" & vbCrLf
-            sAll &= oText.P1.Z.ToString & vbCrLf
+            sAll &= oText.P1.Z.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
             sAll &= " 40" & vbCrLf
             ' Group 40 is the text height, and group 1 below is the text string.
             sAll &= oText.Boyut.ToString & vbCrLf
@@ -276,17 +277,17 @@ Public Class DXF
             sAll &= " 6" & vbCrLf
             sAll &= "CONTINUOUS" & vbCrLf
             sAll &= " 10" & vbCrLf
-            sAll &= oLine.P1.Y.ToString & vbCrLf
+            sAll &= oLine.P1.Y.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
             sAll &= " 20" & vbCrLf
-            sAll &= oLine.P1.X.ToString & vbCrLf
+            sAll &= oLine.P1.X.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
             sAll &= " 30" & vbCrLf
-            sAll &= oLine.P1.Z.ToString & vbCrLf
+            sAll &= oLine.P1.Z.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
             sAll &= " 11" & vbCrLf
-            sAll &= oLine.P2.Y.ToString & vbCrLf
+            sAll &= oLine.P2.Y.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
             sAll &= " 21" & vbCrLf
-            sAll &= oLine.P2.X.ToString & vbCrLf
+            sAll &= oLine.P2.X.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
             sAll &= " 31" & vbCrLf
-            sAll &= oLine.P2.Z.ToString & vbCrLf
+            sAll &= oLine.P2.Z.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
             sAll &= " 0" & vbCrLf
         Next
 

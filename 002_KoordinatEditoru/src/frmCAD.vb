@@ -128,10 +128,8 @@ Public Class frmCAD
                 CADZoomIn(translateMatrix, ShiftX, ShiftY)
         End Select
 
-        ' Only the first layer is tested for points before any path is transformed.
-        If MyLayerPath(0).PointCount > 0 Then  'Eleman varsa
-            TransformPaths(translateMatrix)
-        End If
+        ' Every layer is transformed, so the paths follow the screen whichever layers hold shapes.
+        TransformPaths(translateMatrix)
         DrawPaths()
     End Sub
     Private Sub PictureBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
@@ -184,7 +182,9 @@ Public Class frmCAD
         ElseIf MyUser.ActiveCommand = "ZoomWindow" AndAlso Not IsNothing(UserPnt1) Then
             DrawPaths()
             ZoomRectangle = New Rectangle(CInt(Min(WindowPnt1.X, e.X)), CInt(Min(WindowPnt1.Y, e.Y)), CInt(Abs(e.X - WindowPnt1.X)), CInt(Abs(e.Y - WindowPnt1.Y)))
-            PictureBox1.CreateGraphics.DrawRectangle(New Pen(ZoomRectangleColor), ZoomRectangle)
+            Using MyGraphics As Graphics = PictureBox1.CreateGraphics, MyPen As New Pen(ZoomRectangleColor)
+                MyGraphics.DrawRectangle(MyPen, ZoomRectangle)
+            End Using
         End If
     End Sub
     Private Sub CADZoomExtend()
@@ -235,13 +235,17 @@ Public Class frmCAD
             ' Refresh clears the box first. The paths are then drawn straight onto the control, so
             ' the next repaint of the box erases them.
             PictureBox1.Refresh()
-            PictureBox1.CreateGraphics.SmoothingMode = SmoothingMode.HighSpeed
-            For i = 0 To CShort(MyLayerPath.GetUpperBound(0) - 1)
-                ' Path i takes its colour from row i of the Layer table, so path order must match
-                ' the row order.
-                PictureBox1.CreateGraphics.DrawPath(GetPen(MyDataEnvironment.Ds.Tables("Layer").Rows(i)), MyLayerPath(i))
-            Next
-            PictureBox1.CreateGraphics.DrawPath(Pens.GreenYellow, MySelectedObjectPath)
+            Using MyGraphics As Graphics = PictureBox1.CreateGraphics
+                MyGraphics.SmoothingMode = SmoothingMode.HighSpeed
+                For i = 0 To CShort(MyLayerPath.GetUpperBound(0) - 1)
+                    ' Path i takes its colour from row i of the Layer table, so path order must match
+                    ' the row order.
+                    Using MyPen As Pen = GetPen(MyDataEnvironment.Ds.Tables("Layer").Rows(i))
+                        MyGraphics.DrawPath(MyPen, MyLayerPath(i))
+                    End Using
+                Next
+                MyGraphics.DrawPath(Pens.GreenYellow, MySelectedObjectPath)
+            End Using
         Catch ex As Exception
 
         End Try
@@ -259,7 +263,7 @@ Public Class frmCAD
         GetBrush = mybrush
     End Function
     ''' <summary>
-    ''' A new pen is made on every call.
+    ''' A new pen is made on every call; the caller disposes it.
     ''' </summary>
     Private Function GetPen(ByVal PenData As DataRow) As Pen
         Dim MyColor As Color

@@ -69,6 +69,15 @@ Public Class FrmCADTests
             Mouse(f.PictureBox1, "MouseDown", MouseButtons.Left, 20, 20)
             Mouse(f.PictureBox1, "MouseDown", MouseButtons.Left, 20, 20)
             Assert.Equal(m0 / 1.25, MyScreen.m, 9)
+            ' Shapes on a later layer follow the zoom when the first layer is empty.
+            MyDataEnvironment.Ds.Tables("Layer").Rows(0)("Visible") = False
+            MyDataEnvironment.NewLayer("Pafta", Color.Cyan.ToArgb(), True)
+            MyDataEnvironment.NewLine("Pafta", "1", 4000, 500, 0, 4100, 600, 0, 0, 0)
+            MyCAD.BuildPath(f.PictureBox1.Height, MyDataEnvironment.Ds)
+            Dim w0 = MyLayerPath(1).GetBounds().Width
+            f.ZoomInButton.PerformClick()
+            Mouse(f.PictureBox1, "MouseDown", MouseButtons.Left, 20, 20)
+            Assert.Equal(w0 * 1.25, MyLayerPath(1).GetBounds().Width, 1)
         End Using
     End Sub
 
@@ -184,7 +193,39 @@ Public Class FrmCADTests
             back.ReadXml(de)
             Assert.Equal(6, back.Tables("Point").Rows.Count)
             Assert.Equal("4070", back.Tables("Point").Rows(5)("X"))
+            ' A comma culture still writes dot decimals.
+            Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("tr-TR")
+            MyDataEnvironment.NewPoint("NOKTA", "7", 4050.25, 550.5, 0)
+            Call New DXF().Out(MyDataEnvironment.ToDrawing, dxf)
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+            Assert.Contains("550.5", IO.File.ReadAllLines(dxf))
+            ' A drawing without points still opens and closes its ENTITIES section.
+            MyDataEnvironment.Clear()
+            Call New DXF().Out(MyDataEnvironment.ToDrawing, dxf)
+            lines = IO.File.ReadAllLines(dxf)
+            Assert.Equal("ENDSEC", lines(Array.IndexOf(lines, "ENTITIES") + 2))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub Contour_AddsEachSegmentOnceAndNothingForBadLevels()
+        Dim d(,) As Double = {{0, 0}, {10, 10}}
+        Dim x() As Double = {0, 10}, y() As Double = {0, 10}, levels() As Double = {5}, bad() As Double = {5, 3}
+        MyScreen = New CAD.Screen With {.MinPoint = New CAD.Drawing.Point(0, 0), .m = 1}
+        Dim cizgi = MyDataEnvironment.Ds.Tables.Add("Cizgi")
+        cizgi.Rows.Add() : cizgi.Rows.Add()
+        Try
+            MyLinePath.Reset()
+            Call New CAD.Contour().Conrec(d, 1, 1, x, y, levels, 1)
+            ' Level 5 runs through the cell centre to the middle of two edges: two segments.
+            Assert.Equal(4, MyLinePath.PointCount)
+            MyLinePath.Reset()
+            Assert.Equal(1, MessageBoxesDuring(Sub() Call New CAD.Contour().Conrec(d, 1, 1, x, y, bad, 2)))
+            Assert.Equal(0, MyLinePath.PointCount)
+        Finally
+            MyDataEnvironment.Ds.Tables.Remove(cizgi)
+        End Try
     End Sub
 
     <Fact>
