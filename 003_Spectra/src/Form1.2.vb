@@ -319,14 +319,12 @@ Partial Public Class Form1
                     Next
                     ' A line whose first two values are both zero marks a station change. Val
                     ' returns 0 for blank or non-numeric text and always reads "." as the decimal
-                    ' point. The first such line is the station (ID and instrument height), and
-                    ' the next is the backsight. Any line with non-zero angles is a sighting under
-                    ' the current station.
-                    If Val(MyNoktaGozlemRowTemp(1)) = 0 And Val(MyNoktaGozlemRowTemp(2)) = 0 Then
-                        ' MoveY alternates between the station line and the backsight line. The
-                        ' first row the writer emits under each station only reads back as the
-                        ' backsight if both its angles are zero. Otherwise it becomes a sighting,
-                        ' and the next zero-angle line is taken as the backsight.
+                    ' point. Such a line is the station (ID and instrument height), and the line
+                    ' after it is the backsight, whatever its angles. Any other line with non-zero
+                    ' angles is a sighting under the current station.
+                    If (Val(MyNoktaGozlemRowTemp(1)) = 0 And Val(MyNoktaGozlemRowTemp(2)) = 0) Or MoveY Then
+                        ' MoveY is set by the station line, so the first row the writer emits
+                        ' under each station reads back as its backsight.
                         If Not MoveY Then
                             MySession.DN = New PoligonPoint(MyNoktaGozlemRowTemp(0))
                             MySession.Alet = New TotalStation(ValidateNumberDecimalSeparator(MyNoktaGozlemRowTemp(4)))
@@ -400,6 +398,7 @@ Partial Public Class Form1
                             j += 1
                         End If
                     Next
+                    Array.Clear(NCNRowtemp, j, NCNRowtemp.Length - j)
                     ' The file's second value is read as Y and the third as X. They are stored
                     ' back swapped, so cell 1 gets the third value and cell 2 the second.
                     MyY = ValidateNumberDecimalSeparator(NCNRowtemp(1))
@@ -435,7 +434,7 @@ Partial Public Class Form1
                     For i As Int64 = 0 To ObservationsGridView.RowCount - 2
                         ' Rows with an empty station cell are skipped and do not update the
                         ' previous-station value.
-                        If Not ObservationsGridView.Rows.Item(i).Cells(0).Value.ToString = "" Then
+                        If Not CStr(ObservationsGridView.Rows.Item(i).Cells(0).Value) = "" Then
 
                             ' A station line is written only when the station cell differs from
                             ' the previous written row. A station that appears again after another

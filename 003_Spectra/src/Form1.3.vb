@@ -57,11 +57,11 @@ Partial Public Class Form1
 #End Region
 #Region "LMN Functions"
     ''' <summary>
-    ''' Returns the first matching point row. If nothing matches, the point keeps its default ID and
+    ''' Returns the first matching point row. If nothing matches, the point keeps the asked ID and
     ''' zero coordinates, which ReferansNoktalariSec reads as "not known".
     ''' </summary>
     Private Function GetPoint(ByVal sID As String) As Survey.PoligonPoint
-        Dim mPoint As New Survey.PoligonPoint
+        Dim mPoint As New Survey.PoligonPoint(sID)
         For i = 0 To PointsGridView.RowCount - 2
             If sID = PointsGridView.Rows(i).Cells(0).Value.ToString Then
                 mPoint.ID = sID
@@ -182,7 +182,7 @@ Partial Public Class Form1
                 Dim BN As Survey.PoligonPoint = GetPoint(mObs.TakeometriNokta.ID)
                 If Not BN.X = 0 Or Not BN.Y = 0 Then
                     mSession.BN = BN.ToObservationPoint
-                    mSession.IlkDogrultu = GetIlkDogrultu(mSession.DN, mSession.BN)
+                    mSession.IlkDogrultu = GetIlkDogrultu(mSession.DN, mSession.BN, mObs.ID)
                     Exit For
                 End If
             Next
@@ -192,13 +192,13 @@ Partial Public Class Form1
         Return mSession
     End Function
     ''' <summary>
-    ''' Horizontal reading toward the backsight from the first matching observation row. Stays 0
-    ''' when no row matches or on error.
+    ''' Horizontal reading toward the backsight from the first matching observation row at or
+    ''' after IlkSatir, the session's own backsight row. Stays 0 when no row matches or on error.
     ''' </summary>
-    Private Function GetIlkDogrultu(ByVal DurulanNokta As Survey.PoligonPoint, ByVal BakilanNokta As Survey.ObservationPoint) As Double
+    Private Function GetIlkDogrultu(ByVal DurulanNokta As Survey.PoligonPoint, ByVal BakilanNokta As Survey.ObservationPoint, ByVal IlkSatir As Long) As Double
         GetIlkDogrultu = 0
         Try
-            For k = 0 To ObservationsGridView.RowCount - 2
+            For k = IlkSatir To ObservationsGridView.RowCount - 2
                 If (ObservationsGridView.Rows(k).Cells(0).Value.ToString = DurulanNokta.ID) And (ObservationsGridView.Rows(k).Cells(2).Value.ToString = BakilanNokta.ID) Then
                     GetIlkDogrultu = CDbl(ValidateNumberDecimalSeparator(ObservationsGridView.Rows(k).Cells(4).Value.ToString))
                     Exit For
@@ -209,10 +209,11 @@ Partial Public Class Form1
         End Try
     End Function
     Private Function CalcJob(ByVal mJob As Collection) As Collection
+        Dim mCalculated As New Collection
         Try
             For Each mSession As Survey.Session In mJob
                 ' A session whose station has no sight to a known point has no BN. "No" stops the
-                ' remaining sessions, but WriteJob still gets every session.
+                ' remaining sessions. Only computed sessions are returned for WriteJob.
                 If Not IsNothing(mSession.BN) Then
                     mSession.Semt = CDbl(mSession.SemtHesapla)
                     For Each mObs As Survey.Observation In mSession.Observations
@@ -228,6 +229,7 @@ Partial Public Class Form1
                         ' it.
                         mObs.TakeometriNokta.Z = mSession.DN.Z + mSession.Alet.AletYuksekligi - mObs.TakeometriNokta.Reflektor.ReflektorYuksekligi + mObs.EgikMesafe * Math.Cos(mObs.DuseyAci / 63.66197723675813)
                     Next
+                    mCalculated.Add(mSession)
                 Else
                     If MessageBox.Show(mSession.DN.ID.ToString + " noktasından bilinen noktalara bakış yapılmamış." + Chr(13) + Chr(10) + "Diğer noktaların hesabına devam edilsin mi?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> Windows.Forms.DialogResult.Yes Then
                         Exit For
@@ -237,7 +239,7 @@ Partial Public Class Form1
         Catch ex As Exception
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Return mJob
+        Return mCalculated
     End Function
     ''' <summary>
     ''' Writes with three decimals ("F3"), using the current culture's decimal mark and no group
@@ -346,13 +348,13 @@ Partial Public Class Form1
                         ' Fields are ID, Y, X, Z, then "0" and three empty quoted fields. Commas
                         ' become dots so the decimal point is always ".". Fields are split by
                         ' spaces, so an ID containing a space shifts the columns.
-                        MyString = PointsGridView.Rows(i).Cells(0).Value.ToString + MySeparator + CDbl(PointsGridView.Rows(i).Cells(2).Value).ToString("G").Replace(",", ".") + MySeparator + CDbl(PointsGridView.Rows(i).Cells(1).Value).ToString("G").Replace(",", ".") + MySeparator + CDbl(PointsGridView.Rows(i).Cells(3).Value).ToString("G").Replace(",", ".") + MySeparator + "0" + MySeparator + """""" + MySeparator + """""" + MySeparator + """"""
+                        MyString = PointsGridView.Rows(i).Cells(0).Value.ToString + MySeparator + CDbl(ValidateNumberDecimalSeparator(Convert.ToString(PointsGridView.Rows(i).Cells(2).Value))).ToString("G").Replace(",", ".") + MySeparator + CDbl(ValidateNumberDecimalSeparator(Convert.ToString(PointsGridView.Rows(i).Cells(1).Value))).ToString("G").Replace(",", ".") + MySeparator + CDbl(ValidateNumberDecimalSeparator(Convert.ToString(PointsGridView.Rows(i).Cells(3).Value))).ToString("G").Replace(",", ".") + MySeparator + "0" + MySeparator + """""" + MySeparator + """""" + MySeparator + """"""
                         MyStreamWriter.WriteLine(MyString)
                     End If
                 Next
                 MyStreamWriter.Close()
-            Catch ex As FileIO.MalformedLineException
-                MsgBox("Satır " & ex.Message & " geçerli değildi. Atlandı.")
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 ObservationsGridView.Cursor = Cursors.Default
             End Try

@@ -168,9 +168,9 @@ Partial Public Class Form1
                     xlPoligon.Cells(index, 4) = "5"
                     xlPoligon.Cells(index, 5) = "1"
                     xlPoligon.Cells(index, 6) = PR.NumberOfSatellites
-                    ' N0 gives RMS no decimals and writes it as text, e.g. 0.4 becomes "0" and 0.7
-                    ' becomes "1".
-                    xlPoligon.Cells(index, 7) = PR.RMS.ToString("N0")
+                    ' F3 gives RMS in metres to the millimetre and writes it as text, e.g. 0.012
+                    ' becomes "0.012".
+                    xlPoligon.Cells(index, 7) = PR.RMS.ToString("F3")
                     xlPoligon.Cells(index, 8) = PR.PDOP
                     xlPoligon.Cells(index, 9) = PR.SurveyMethod
                     xlPoligon.Cells(index, 10) = PR.Method
@@ -297,8 +297,8 @@ Partial Public Class Form1
                     xlDetay.Cells(index, 3) = "1"
                     xlDetay.Cells(index, 4) = "1"
                     xlDetay.Cells(index, 5) = PR.NumberOfSatellites
-                    ' Same rounding as the traverse sheet: 0.4 becomes "0".
-                    xlDetay.Cells(index, 6) = PR.RMS.ToString("N0")
+                    ' Same format as the traverse sheet: 0.021 becomes "0.021".
+                    xlDetay.Cells(index, 6) = PR.RMS.ToString("F3")
                     xlDetay.Cells(index, 7) = PR.PDOP
                     xlDetay.Cells(index, 8) = PR.SurveyMethod
                     xlDetay.Cells(index, 9) = PR.Method
@@ -334,6 +334,7 @@ Partial Public Class Form1
             releaseObject(xlApp)
             releaseObject(xlWorkBook)
             releaseObject(xlDetay)
+            releaseObject(xlPoligon)
 
         End Try
 

@@ -5,8 +5,7 @@ Module mail
 Class Mailer
 
     Public Shared Sub SendMail(ByVal From As String, ByVal [To] As String, ByVal Subject As String, ByVal Body As String, ByVal MailServer As String, Optional ByVal IsBodyHtml As Boolean = True, Optional ByVal MailPort As Integer = 25, Optional ByVal Attachments As String() = Nothing, Optional ByVal AuthUsername As String = Nothing, Optional ByVal AuthPassword As String = Nothing)
-        Dim client As New SmtpClient(MailServer, MailPort)
-        Dim mail As New MailMessage(From, [To], Subject, Body)
+        Using client As New SmtpClient(MailServer, MailPort), mail As New MailMessage(From, [To], Subject, Body)
         mail.IsBodyHtml = IsBodyHtml
         ' Credentials are attached only when both username and password are non-Nothing.
         If ((Not AuthUsername Is Nothing) AndAlso (Not AuthPassword Is Nothing)) Then
@@ -19,6 +18,7 @@ Class Mailer
             Next
         End If
         client.Send(mail)
+        End Using
     End Sub
 
 End Class 'Mailer

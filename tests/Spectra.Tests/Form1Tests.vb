@@ -86,9 +86,10 @@ Public Class Form1Tests
             Run(f, "YDEReader", Temp("A1  0.00000 0.00000 0.000 1.500", "B1 0.00000 0.00000 141.421 1.600", "P1 100.00000 99.50000 100.000 1.700"))
             Assert.Equal("A1|1.5|B1|1.6|0|0|141.421", Row(f.ObservationsGridView, 0, 7))
             Assert.Equal("A1|1.5|P1|1.7|100|99.5|100", Row(f.ObservationsGridView, 1, 7))
-            Run(f, "NCNReader", Temp("N1 5000.5 4000.25 100.1 0 """" """" """"", "N2  5100 4100 90 0"))
+            Run(f, "NCNReader", Temp("N1 5000.5 4000.25 100.1 0 """" """" """"", "N2  5100 4100 90 0", "N3  5200  4200  95"))
             Assert.Equal("N1|4000.25|5000.5|100.1|0", Row(f.PointsGridView, 0, 5))
             Assert.Equal("N2|4100|5100|90|0", Row(f.PointsGridView, 1, 5))
+            Assert.Equal("N3|4200|5200|95|", Row(f.PointsGridView, 2, 5))
             f.NewToolStripMenuItem.PerformClick()
             Assert.Equal(1, f.PointsGridView.RowCount)
             Assert.Equal(1, f.ObservationsGridView.RowCount)
@@ -98,8 +99,8 @@ Public Class Form1Tests
     <Fact>
     Public Sub YdeWriter_WrittenFileReadsBackTheSameObservations()
         Using f = Open()
-            Run(f, "YDEReader", Temp("S1 0.00000 0.00000 0.000 1.500", "B1 0.00000 0.00000 141.421 1.600", "P1 100.00000 99.50000 1234.567 1.700",
-                                     "S2 0.00000 0.00000 0.000 1.400", "B2 0.00000 0.00000 90.000 1.400", "P2 150.00000 90.00000 200.000 1.200"))
+            Run(f, "YDEReader", Temp("S1 0.00000 0.00000 0.000 1.500", "B1 0.00000 99.80000 141.421 1.600", "P1 100.00000 99.50000 1234.567 1.700",
+                                     "S2 0.00000 0.00000 0.000 1.400", "B2 0.00000 100.00000 90.000 1.400", "P2 150.00000 90.00000 200.000 1.200"))
             Dim before = Enumerable.Range(0, 4).Select(Function(i) Row(f.ObservationsGridView, i, 7)).ToArray()
             Dim path = IO.Path.GetTempFileName()
             Run(f, "YDEWriter", path)
@@ -107,6 +108,8 @@ Public Class Form1Tests
             f.ObservationsGridView.Rows.Clear()
             Assert.Equal(0, MessageBoxesDuring(Sub() Run(f, "YDEReader", path)))
             Assert.Equal(before, Enumerable.Range(0, 4).Select(Function(i) Row(f.ObservationsGridView, i, 7)).ToArray())
+            ' Each backsight is the line after its station line, whatever its zenith angle.
+            Assert.Equal("S2|1.4|B2|1.4|0|100|90", before(2))
             Assert.Equal("S2|1.4|P2|1.2|150|90|200", before(3))
             Assert.Equal("S1|1.5|P1|1.7|100|99.5|1234.567", before(1))
         End Using
@@ -119,6 +122,15 @@ Public Class Form1Tests
             Assert.Equal({"929.289", "929.289", "99.900"}, {f.ObservationsGridView.Rows(1).Cells(8).Value, f.ObservationsGridView.Rows(1).Cells(9).Value, f.ObservationsGridView.Rows(1).Cells(10).Value})
             Assert.Equal({"2139.680", "2139.680", "81.487"}, {f.ObservationsGridView.Rows(3).Cells(8).Value, f.ObservationsGridView.Rows(3).Cells(9).Value, f.ObservationsGridView.Rows(3).Cells(10).Value})
             Assert.Equal(900, CDbl(f.ObservationsGridView.Rows(0).Cells(8).Value), 2)
+            ' A second setup on S1 is oriented by its own backsight reading, and a station with no
+            ' known backsight, continued with Yes, gets no coordinates.
+            f.ObservationsGridView.Rows.Add("S1", "1.5", "B1", "1.6", "50", "100", "141.421", "bn")
+            f.ObservationsGridView.Rows.Add("S1", "1.5", "P3", "1.6", "150", "100", "100", "bina")
+            f.ObservationsGridView.Rows.Add("S3", "1.5", "X1", "1.6", "0", "100", "10", "")
+            AnswerMessageBox("Yes")
+            f.ToolStripMenuItem1.PerformClick()
+            Assert.Equal({"929.289", "929.289"}, {f.ObservationsGridView.Rows(5).Cells(8).Value, f.ObservationsGridView.Rows(5).Cells(9).Value})
+            Assert.Null(f.ObservationsGridView.Rows(6).Cells(8).Value)
         End Using
     End Sub
 
@@ -153,6 +165,15 @@ Public Class Form1Tests
             Run(f, "NCNReader", ncn)
             Assert.Equal("P1|929.289|929.289|99.9", Row(f.PointsGridView, 1, 4))
             Assert.Equal("P2|2139.68|2139.68|81.487", Row(f.PointsGridView, 3, 4))
+            ' Dot decimals in the grid are read right under a comma culture.
+            Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("tr-TR")
+            Run(f, "NCNWriter", ncn)
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+            Assert.StartsWith("P2 2139.68 2139.68 81.487 ", File.ReadAllLines(ncn)(3))
+            ' A points grid shorter than the observations grid gives a message, not a crash.
+            f.PointsGridView.Rows.RemoveAt(3)
+            Assert.Equal(1, MessageBoxesDuring(Sub() Run(f, "NCNWriter", ncn)))
         End Using
     End Sub
 
@@ -177,8 +198,9 @@ Public Class Form1Tests
     Public Sub JxlDonusum_WritesShiftedWorkbook()
         Dim jxl = Temp("<JOBFile><FieldBook>",
             "<PointRecord ID=""P1"" TimeStamp=""2026-05-04T10:00:00""><Name>P1</Name><SurveyMethod>Fixed</SurveyMethod><Method>RTK</Method>",
-            "<QualityControl1><NumberOfSatellites>12</NumberOfSatellites><RelativeDOPs>false</RelativeDOPs><PDOP>1.5</PDOP><HDOP>0.8</HDOP><VDOP>1.2</VDOP><RMS>0.7</RMS></QualityControl1></PointRecord>",
-            "<PointRecord ID=""D1"" TimeStamp=""2026-05-04T10:05:00""><Name>D1</Name><SurveyMethod>Fixed</SurveyMethod><Method>RTK</Method></PointRecord>",
+            "<QualityControl1><NumberOfSatellites>12</NumberOfSatellites><RelativeDOPs>false</RelativeDOPs><PDOP>1.5</PDOP><HDOP>0.8</HDOP><VDOP>1.2</VDOP><RMS>0.012</RMS></QualityControl1></PointRecord>",
+            "<PointRecord ID=""D1"" TimeStamp=""2026-05-04T10:05:00""><Name>D1</Name><SurveyMethod>Fixed</SurveyMethod><Method>RTK</Method>",
+            "<QualityControl1><NumberOfSatellites>9</NumberOfSatellites><RelativeDOPs>false</RelativeDOPs><PDOP>2.1</PDOP><HDOP>1.1</HDOP><VDOP>1.8</VDOP><RMS>0.021</RMS></QualityControl1></PointRecord>",
             "</FieldBook><Reductions>",
             "<Point><ID>P1</ID><Name>P1</Name><SurveyMethod>Fixed</SurveyMethod><Classification>Normal</Classification><Grid><North>4400000.10</North><East>500000.20</East><Elevation>100.30</Elevation></Grid></Point>",
             "<Point><ID>D1</ID><Name>D1</Name><SurveyMethod>Fixed</SurveyMethod><Classification>Normal</Classification><Grid><North>4400100.00</North><East>500100.00</East><Elevation>90.00</Elevation></Grid></Point>",
@@ -194,11 +216,12 @@ Public Class Form1Tests
                 Assert.Equal("P1", pol.Cell(9, 1).GetString())
                 Assert.Equal(500000.2 - 0.5, pol.Cell(9, 11).GetDouble(), 6)
                 Assert.Equal(4400000.1 + 0.25, pol.Cell(9, 12).GetDouble(), 6)
-                Assert.Equal("1", pol.Cell(9, 7).GetString())
+                Assert.Equal("0.012", pol.Cell(9, 7).GetString())
                 Assert.True(pol.Range("A5:P5").IsMerged())
                 Assert.Equal(1, pol.Pictures.Count)
                 Assert.Equal("D1", det.Cell(9, 1).GetString())
                 Assert.Equal(4400100.25, det.Cell(9, 11).GetDouble(), 6)
+                Assert.Equal("0.021", det.Cell(9, 6).GetString())
                 Assert.True(det.Cell(10, 1).IsEmpty())
             End Using
         End Using
