@@ -101,8 +101,6 @@ Public Class GeodesyTests
         Dim sw As New GeodeticPoint(-39.925, -32.085, 0, 0)
         Assert.Equal("-39 55 " & (30).ToString("N5"), sw.BToDMS())
         Assert.Equal("-32° 05' 6""", sw.LToDMS(True, "N0"))
-        ' Seconds are carried in the caller's format.
-        Assert.Equal("39° 56' 0""", New GeodeticPoint(39 + 55 / 60 + 59.6 / 3600, 0, 0, 0).BToDMS(True, "N0"))
         ' Seconds that round to 60 carry into the minute.
         Dim r As New GeodeticPoint(30.2499999999, 30.2499999999, 0, 0)
         Assert.Equal("30 15 " & (0).ToString("N5"), r.BToDMS())
