@@ -64,7 +64,6 @@ Partial Public Class Form1
         Dim mPoint As New Survey.PoligonPoint(sID)
         For i = 0 To PointsGridView.RowCount - 2
             If sID = PointsGridView.Rows(i).Cells(0).Value.ToString Then
-                mPoint.ID = sID
                 mPoint.X = CDbl(PointsGridView.Rows(i).Cells(1).Value)
                 mPoint.Y = CDbl(PointsGridView.Rows(i).Cells(2).Value)
                 mPoint.Z = CDbl(PointsGridView.Rows(i).Cells(3).Value)
