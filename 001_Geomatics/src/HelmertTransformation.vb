@@ -1,4 +1,3 @@
-Imports Geodesy
 Public Class HelmertTransformation
     Public Class TransformationParameters
         Public ShiftX As Double
