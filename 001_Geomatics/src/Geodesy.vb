@@ -76,7 +76,7 @@ Public Class Geodesy
                     CDbl(ValidateNumberDecimalSeparator(rdr3("FalseEasting").ToString)), _
                     CDbl(ValidateNumberDecimalSeparator(rdr3("FalseNorthing").ToString)), _
                     CDbl(ValidateNumberDecimalSeparator(rdr3("ScaleFactor").ToString)), _
-                    CDbl("0")), _
+                    0), _
                     rdr3("ProjectionID").ToString)
                 Loop
             Loop While rdr3.NextResult
@@ -952,7 +952,6 @@ Public Class Geodesy
             ' A constructor cannot replace Me, so the sheet is built in mResult and its fields are
             ' copied over below.
             Dim mResult As New MapSheet
-            Dim ATOM1 As String = ""
 
             ' Name length decides the level: 3 is 1:100000, 5 is 1:50000, 8 is 1:10000, 10 is
             ' 1:5000, 12 is 1:2000 and 14 is 1:1000. Only lengths 10, 12 and 14 pass through
