@@ -19,33 +19,33 @@ Public Class HelmertTransformation
         Dim i As Long
         ' Two rows per point, northing then easting, and four unknowns: ShiftX, ShiftY, a, b.
         ' CreateMatrixl must keep the same row order.
-        Dim id As Double(,) = New Double(mpntSourcePoints.Count * 2 - 1, 3) {}
+        Dim MatrixA As Double(,) = New Double(mpntSourcePoints.Count * 2 - 1, 3) {}
         For Each mpnt As GeodeticPoint In mpntSourcePoints
             ' Northing row models N' = ShiftX + a·N − b·E, the same formula TranslatePoints
             ' applies.
-            id(i * 2, 0) = 1
-            id(i * 2, 1) = 0
-            id(i * 2, 2) = mpnt.Northing
-            id(i * 2, 3) = -mpnt.Easting
-            id(i * 2 + 1, 0) = 0
+            MatrixA(i * 2, 0) = 1
+            MatrixA(i * 2, 1) = 0
+            MatrixA(i * 2, 2) = mpnt.Northing
+            MatrixA(i * 2, 3) = -mpnt.Easting
+            MatrixA(i * 2 + 1, 0) = 0
             ' Easting row models E' = ShiftY + b·N + a·E.
-            id(i * 2 + 1, 1) = 1
-            id(i * 2 + 1, 2) = mpnt.Easting
-            id(i * 2 + 1, 3) = mpnt.Northing
+            MatrixA(i * 2 + 1, 1) = 1
+            MatrixA(i * 2 + 1, 2) = mpnt.Easting
+            MatrixA(i * 2 + 1, 3) = mpnt.Northing
             i = i + 1
         Next mpnt
-        CreateMatrixA = id
+        CreateMatrixA = MatrixA
     End Function
     'Create an array of required format for the "l" matrix
     Private Function CreateMatrixl(ByVal mpntTargetPoints As Collection) As Double()
         Dim i As Long
-        Dim id(mpntTargetPoints.Count * 2 - 1) As Double
+        Dim Matrixl(mpntTargetPoints.Count * 2 - 1) As Double
         For Each mpnt As GeodeticPoint In mpntTargetPoints
-            id(i * 2) = mpnt.Northing
-            id(i * 2 + 1) = mpnt.Easting
+            Matrixl(i * 2) = mpnt.Northing
+            Matrixl(i * 2 + 1) = mpnt.Easting
             i = i + 1
         Next mpnt
-        CreateMatrixl = id
+        CreateMatrixl = Matrixl
     End Function
     Public Function CalculateTransformationOutput(ByVal SourcePoints As Collection, ByVal TargetPoints As Collection) As TransformationOutput
         'We use SI to calculate the translation parameters which relates points in the source system to points in the target system
