@@ -878,7 +878,7 @@ Public Class Geodesy
             'Interpolation Method is IDW (Inverse Distance Weighted) Methods
             'm power of distance
             Dim Dist(Points.Count) As Double
-            Dim numerator, demoninator As Double
+            Dim numerator, denominator As Double
             ' Weights are 1 / d^3, and all of them are positive, so the result always lies between
             ' the smallest and largest undulation in Points.
             Dim m As Short = 3
@@ -891,10 +891,10 @@ Public Class Geodesy
                 'φ(Latitude) değeri x yerine yazılmıştır.
                 Dist(i) = Math.Sqrt((Point.Latitude - Points(i).Latitude) ^ 2 + (Point.Longitude - Points(i).Longitude) ^ 2) + 0.000000000000000001
                 numerator += Points(i).GeoidOndulation / (Dist(i) ^ m)
-                demoninator += 1 / (Dist(i) ^ m)
+                denominator += 1 / (Dist(i) ^ m)
             Next
 
-            Return numerator / demoninator
+            Return numerator / denominator
         End Function
 
     End Class
