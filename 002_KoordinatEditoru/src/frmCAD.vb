@@ -2,9 +2,6 @@ Option Strict On
 
 Imports System.Math
 Imports System.Drawing.Drawing2D
-Imports CAD
-Imports CAD.Drawing
-Imports CAD.Utility
 Imports Geomatics.Geodesy
 Public Class frmCAD
     ''' <summary>
