@@ -83,7 +83,7 @@ Public Class dlgPaftaIndex
         PictureBox2.Visible = False
     End Sub
 
-    Private Sub Dialog4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub dlgPaftaIndex_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         PictureBox1.Load(IO.Path.Combine(My.Application.Info.DirectoryPath, "Resources", "Tr.png"))
     End Sub
 

@@ -26,17 +26,17 @@ Public Class frmCAD
         ' The picture box is black, so the zoom window is drawn in white.
         ZoomRectangleColor = Color.White
         AddHandler PictureBox1.MouseDown, AddressOf PictureBox1_MouseDown
-        AddHandler PictureBox1.MouseMove, AddressOf PictureBox1_MouseMove1
+        AddHandler PictureBox1.MouseMove, AddressOf PictureBox1_MouseMove
         ' Mono neither paints a form that its controls cover nor sizes the top panel to both its
         ' strips, so the paths are drawn on the content panel's paint too and the panel keeps
         ' the height of the menu and the toolbar.
-        AddHandler ToolStripContainer2.ContentPanel.Paint, AddressOf Form2_Paint
+        AddHandler ToolStripContainer2.ContentPanel.Paint, AddressOf frmCAD_Paint
         ToolStripContainer2.TopToolStripPanel.AutoSize = False
         ToolStripContainer2.TopToolStripPanel.Height = MenuStrip1.Height + ToolStrip1.Height
         ToolStrip1.PerformLayout()
     End Sub
 
-    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCAD_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         PictureBox1.Cursor = MyCursors.Normal
         ' A centre X below 360 is shown with 8 decimals and larger values with 3. Small
         ' angular-size numbers need the extra precision; projected values don't.
@@ -91,7 +91,7 @@ Public Class frmCAD
         MySelectedObjectPath.Transform(translateMatrix)
     End Sub
 
-    Private Sub Form2_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
+    Private Sub frmCAD_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
         Dim MouseMoveValue As Integer
 
         ' One wheel notch gives a Delta of 120. With 3 scroll lines that is 120 * 3 / 120 = 3.
@@ -161,7 +161,7 @@ Public Class frmCAD
             End Select
         End If
     End Sub
-    Private Sub PictureBox1_MouseMove1(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         ' World Y is the northing (X column) and world X the easting (Y column).
         MyUser.CurrentScreenPoint = New CAD.Drawing.Point(e.X, e.Y)
         MyUser.CurrentWorldPoint = MyUser.CurrentScreenPoint.ToWorld
@@ -213,7 +213,7 @@ Public Class frmCAD
     Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
     End Sub
 
-    Private Sub Form2_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub frmCAD_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' Every paint rebuilds all paths from the dataset before drawing.
         MyCAD.BuildPath(PictureBox1.Height, MyDataEnvironment.Ds)
         DrawPaths()
@@ -272,7 +272,7 @@ Public Class frmCAD
         GetPen = mypen
     End Function
 
-    Private Sub Form2_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize, PictureBox1.Resize
+    Private Sub frmCAD_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize, PictureBox1.Resize
         ' MyDevice keeps the picture box size that the wheel zoom uses for its centring offset,
         ' also when the box is laid out after the form is resized.
         MyDevice.Height = PictureBox1.Height
