@@ -301,10 +301,8 @@ Public Class frmCAD
     End Sub
 
     Private Sub StandartPaftaAcToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StandartPaftaAcToolStripMenuItem.Click
-        Dim mydpafta As New dlgPafta
         Dim MyOneMilyonPafta As New MapSheet
-        ' The result is read from the same default dlgPafta instance that was shown, not from
-        ' mydpafta.
+        ' The result is read from the same default dlgPafta instance that was shown.
         dlgPafta.ShowDialog()
         If dlgPafta.DialogResult = DialogResult.OK Then
             MyOneMilyonPafta = dlgPafta.MyPafta
@@ -340,10 +338,8 @@ Public Class frmCAD
                 MyDelaunay.Vertex(CInt(I)).z = CDbl(row.Item(3))
             Next
             ' The returned count is the number of triangles read back below.
-            Dim vertex As Long = MyDelaunay.Triangulate(I)
-            Dim path As GraphicsPath
-            Dim PathIDimention As Long
-            path = New GraphicsPath
+            Dim TriangleCount As Long = MyDelaunay.Triangulate(I)
+            Dim TriangleIndex As Long
             Dim p1, p2, p3 As CAD.Drawing.Point
             Dim TriangleRow As DataRow
 
@@ -367,12 +363,12 @@ Public Class frmCAD
                 ' them.
                 MyDataEnvironment.Ds.Tables("Triangle").Rows.Clear()
             End If
-            For PathIDimention = 1 To vertex
-                p1 = New CAD.Drawing.Point(CDbl(MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(PathIDimention)).vv0)).x), CDbl(MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(PathIDimention)).vv0)).y), CDbl(MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(PathIDimention)).vv0)).z))
-                p2 = New CAD.Drawing.Point(CDbl(MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(PathIDimention)).vv1)).x), CDbl(MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(PathIDimention)).vv1)).y), CDbl(MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(PathIDimention)).vv1)).z))
-                p3 = New CAD.Drawing.Point(CDbl(MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(PathIDimention)).vv2)).x), CDbl(MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(PathIDimention)).vv2)).y), CDbl(MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(PathIDimention)).vv2)).z))
+            For TriangleIndex = 1 To TriangleCount
+                p1 = New CAD.Drawing.Point(MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(TriangleIndex)).vv0)).x, MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(TriangleIndex)).vv0)).y, MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(TriangleIndex)).vv0)).z)
+                p2 = New CAD.Drawing.Point(MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(TriangleIndex)).vv1)).x, MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(TriangleIndex)).vv1)).y, MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(TriangleIndex)).vv1)).z)
+                p3 = New CAD.Drawing.Point(MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(TriangleIndex)).vv2)).x, MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(TriangleIndex)).vv2)).y, MyDelaunay.Vertex(CInt(MyDelaunay.Triangle(CInt(TriangleIndex)).vv2)).z)
                 TriangleRow = MyDataEnvironment.Ds.Tables("Triangle").NewRow
-                TriangleRow.Item("ID") = PathIDimention
+                TriangleRow.Item("ID") = TriangleIndex
                 TriangleRow.Item("X1") = p1.Y
                 TriangleRow.Item("Y1") = p1.X
                 TriangleRow.Item("Z1") = p1.Z
@@ -454,7 +450,6 @@ Public Class frmCAD
     End Sub
 
     Private Sub TabakalarToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabakalarToolStripMenuItem.Click
-        Dim MyDialog As New dlgLayer
         ' The paths are rebuilt whatever the dialog returns, so layer edits show at once.
         dlgLayer.ShowDialog()
         MyCAD.BuildPath(PictureBox1.Height, MyDataEnvironment.Ds)
