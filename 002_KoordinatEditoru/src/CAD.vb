@@ -458,9 +458,9 @@ nextIand_nextJ:
     Public Class Delaunay
         '///Üçgen ve Nokta Struct lları -----------------------------------------------------------
         Public Structure dTriangle
-            Dim vv0 As Long    ' / Tem_Public_VariBle
-            Dim vv1 As Long    ' / Tem_Public_VariBle
-            Dim vv2 As Long    ' / Tem_Public_VariBle
+            Dim vv0 As Long
+            Dim vv1 As Long
+            Dim vv2 As Long
         End Structure
 
         Public Structure dVertex
@@ -474,7 +474,6 @@ nextIand_nextJ:
 
         Public Vertex(MaxVertices) As dVertex
         Public Triangle(MaxTriangles) As dTriangle
-        Private MyCAD As New CAD
         ''' <summary>
         ''' Returns True when (xp,yp) lies inside or on the circumcircle. The centre is where the
         ''' perpendicular bisectors of edges 1-2 and 2-3 meet. When one of these edges is horizontal
