@@ -1,6 +1,5 @@
 Public Class DXF
     Public Sub Out(ByVal mDrawing As CAD.Drawing, ByVal strFile As String)
-        Dim strError As String = ""
         Try
             Using objSW As New System.IO.StreamWriter(strFile)
 

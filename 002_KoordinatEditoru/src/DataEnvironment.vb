@@ -93,13 +93,13 @@ Public Class DataEnvironment
     ''' <summary>
     ''' Width and Type are Byte, so callers must pass values from 0 to 255.
     ''' </summary>
-    Public Sub NewLine(ByVal mstrLayerName As String, ByVal mdblID As String, _
+    Public Sub NewLine(ByVal mstrLayerName As String, ByVal mstrID As String, _
                     ByVal mdblX1 As Double, ByVal mdblY1 As Double, ByVal mdblZ1 As Double, _
                     ByVal mdblX2 As Double, ByVal mdblY2 As Double, ByVal mdblZ2 As Double, _
                     ByVal mbytWidth As Byte, ByVal mbytType As Byte)
         Dim mnewrow As DataRow
         mnewrow = Ds.Tables("Line").NewRow
-        mnewrow.Item("ID") = mdblID
+        mnewrow.Item("ID") = mstrID
         mnewrow.Item("X1") = mdblX1
         mnewrow.Item("Y1") = mdblY1
         mnewrow.Item("Z1") = mdblZ1
