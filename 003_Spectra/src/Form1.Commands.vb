@@ -5,8 +5,6 @@ Imports Microsoft.Office.Interop
 Imports System.Runtime.InteropServices
 
 Partial Public Class Form1
-    Inherits System.Windows.Forms.Form
-
 #Region "Quick Save Functions"
     Private Sub CSVWriter(ByVal MyFile As String)
         Dim MyString As String = ""

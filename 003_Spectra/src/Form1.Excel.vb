@@ -1,9 +1,6 @@
-Imports Spectra.SharedMethods
 Imports Microsoft.Office.Interop
 
 Partial Public Class Form1
-    Inherits System.Windows.Forms.Form
-
 #Region "EXCEL'E GÖNDERME"
 
     ''' <summary>

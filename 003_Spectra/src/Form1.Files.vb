@@ -4,8 +4,6 @@ Imports Microsoft.VisualBasic.FileIO
 
 
 Partial Public Class Form1
-    Inherits System.Windows.Forms.Form
-
 #Region "Raw Okuyucu v8"
     Private Sub SpectraRawReader8(ByVal MyFile As String)
 

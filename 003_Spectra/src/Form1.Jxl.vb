@@ -1,8 +1,6 @@
 Imports System.Xml
 
 Partial Public Class Form1
-    Inherits System.Windows.Forms.Form
-
 #Region "O Grid Dönüştürme Kodları"
     Private Sub JXLDetayToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles JXLDetayToolStripMenuItem.Click
         Try

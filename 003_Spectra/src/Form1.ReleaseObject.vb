@@ -2,8 +2,6 @@ Imports Microsoft.Office.Core
 Imports Microsoft.Office.Interop
 Imports System.Runtime.InteropServices
 Partial Public Class Form1
-    Inherits System.Windows.Forms.Form
-
     ''' <summary>
     ''' Releases a COM wrapper and swallows any error; clearing obj affects only this ByVal copy,
     ''' not the caller's variable.
