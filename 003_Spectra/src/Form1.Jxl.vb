@@ -53,12 +53,12 @@ Partial Public Class Form1
     Private Function OpenJXL() As String
         Try
             Dim sOpenFileName As String = ""
-            Dim CSVOpenFileDialog As OpenFileDialog = New OpenFileDialog()
-            CSVOpenFileDialog.Filter = "JXL Dosyası|*.jxl"
-            CSVOpenFileDialog.FilterIndex = 0
-            CSVOpenFileDialog.RestoreDirectory = True
-            If CSVOpenFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                sOpenFileName = CSVOpenFileDialog.FileName
+            Dim JXLOpenFileDialog As OpenFileDialog = New OpenFileDialog()
+            JXLOpenFileDialog.Filter = "JXL Dosyası|*.jxl"
+            JXLOpenFileDialog.FilterIndex = 0
+            JXLOpenFileDialog.RestoreDirectory = True
+            If JXLOpenFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                sOpenFileName = JXLOpenFileDialog.FileName
             End If
             ' An empty string is returned when the user cancels, and callers check for it.
             Return sOpenFileName
@@ -70,12 +70,12 @@ Partial Public Class Form1
     Private Function SaveXLS() As String
         Try
             Dim sSaveFileName As String = ""
-            Dim CSVSaveFileDialog As SaveFileDialog = New SaveFileDialog()
-            CSVSaveFileDialog.Filter = "Excel Çalışma Kitabı|*.xlsx"
-            CSVSaveFileDialog.FilterIndex = 0
-            CSVSaveFileDialog.RestoreDirectory = True
-            If CSVSaveFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                sSaveFileName = CSVSaveFileDialog.FileName
+            Dim XLSSaveFileDialog As SaveFileDialog = New SaveFileDialog()
+            XLSSaveFileDialog.Filter = "Excel Çalışma Kitabı|*.xlsx"
+            XLSSaveFileDialog.FilterIndex = 0
+            XLSSaveFileDialog.RestoreDirectory = True
+            If XLSSaveFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                sSaveFileName = XLSSaveFileDialog.FileName
             End If
             Return sSaveFileName
         Catch ex As Exception
@@ -96,7 +96,7 @@ Partial Public Class Form1
 
             ' JXL dosyasındaki detay veri içeren ayrıt etiketlerini oku
             Dim MyPointRecordNodes As XmlNodeList = MyXmlDocument.GetElementsByTagName("PointRecord")
-            Dim MyPointRecordNode As XmlNode = MyXmlDocument.CreateElement("PointRecord")
+            Dim MyPointRecordNode As XmlNode
 
             ' JXL dosyasındaki detay veri içeren ayrıtları koleksiyona yaz
             For Each MyPointRecordNode In MyPointRecordNodes
@@ -148,7 +148,7 @@ Partial Public Class Form1
             ' JXL dosyasındaki nokta ayrıtlarını koleksiyona yaz
             Dim MyDetailPoints As Collection = New Collection()
             Dim MyPointNodes As XmlNodeList = MyXmlDocument.GetElementsByTagName("Point")
-            Dim MyPointNode As XmlNode = MyXmlDocument.CreateElement("Point")
+            Dim MyPointNode As XmlNode
 
             For Each MyPointNode In MyPointNodes
                 Dim MyDetailPoint As PointRecord = New PointRecord()
