@@ -422,7 +422,7 @@ Partial Public Class Form1
 #Region "YDE Yazıcı"
 
     Private Sub YDEWriter(ByVal MyFile As String)
-        Dim MyString As String = ""
+        Dim MyLastStation As String = ""
         Dim MyLine As String = ""
         Using MyDoc As New StreamWriter(MyFile)
             With MyDoc
@@ -437,7 +437,7 @@ Partial Public Class Form1
                             ' A station line is written only when the station cell differs from
                             ' the previous written row. A station that appears again after another
                             ' one gets a second station line.
-                            If MyString = ObservationsGridView.Rows.Item(i).Cells(0).Value.ToString Then
+                            If MyLastStation = ObservationsGridView.Rows.Item(i).Cells(0).Value.ToString Then
                                 ' Field order is target, horizontal (5 decimals), vertical (5
                                 ' decimals), slope distance (3 decimals), reflector height (3
                                 ' decimals), with no group separators. Replace turns a comma
@@ -456,7 +456,7 @@ Partial Public Class Form1
                                 .WriteLine(MyLine)
                             End If
 
-                            MyString = ObservationsGridView.Rows.Item(i).Cells(0).Value.ToString
+                            MyLastStation = ObservationsGridView.Rows.Item(i).Cells(0).Value.ToString
                         End If
                     Next
 
