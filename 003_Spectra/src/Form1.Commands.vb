@@ -339,9 +339,10 @@ Partial Public Class Form1
                 Dim MySeparator As String = " "
                 Dim MyString As String = ""
                 ' Loops over observation rows but reads points by the same index. This relies on
-                ' ToolStripMenuItem4 having copied observation row i into point row i.
+                ' ToolStripMenuItem4 having copied observation row i into point row i. A point row
+                ' it left empty, for a session that Hesapla did not compute, is skipped.
                 For i = 0 To ObservationsGridView.RowCount - 2
-                    If ObservationsGridView.Rows(i).Cells(0).Value.ToString <> "" Then
+                    If ObservationsGridView.Rows(i).Cells(0).Value.ToString <> "" AndAlso Convert.ToString(PointsGridView.Rows(i).Cells(0).Value) <> "" Then
                         ' Fields are ID, Y, X, Z, then "0" and three empty quoted fields. Commas
                         ' become dots so the decimal point is always ".". Fields are split by
                         ' spaces, so an ID containing a space shifts the columns.

@@ -157,10 +157,19 @@ Public Class Form1Tests
     <Fact>
     Public Sub Ncn_IsWrittenFromComputedJob()
         Using f = Job()
+            ' A station with no known backsight, continued with Yes, leaves its point row empty;
+            ' that row is skipped and the rows after it are written.
+            f.ObservationsGridView.Rows.Add("S3", "1.5", "X1", "1.6", "0", "100", "10", "")
+            f.ObservationsGridView.Rows.Add("S1", "1.5", "B1", "1.6", "50", "100", "141.421", "bn")
+            f.ObservationsGridView.Rows.Add("S1", "1.5", "P3", "1.6", "150", "100", "100", "bina")
+            AnswerMessageBox("Yes")
+            f.ToolStripMenuItem1.PerformClick()
             f.ToolStripMenuItem4.PerformClick()
             Assert.Equal("P2|2139.68|2139.68|81.487", Row(f.PointsGridView, 3, 4))
             Dim ncn = IO.Path.GetTempFileName()
-            Run(f, "NCNWriter", ncn)
+            Assert.Equal(0, MessageBoxesDuring(Sub() Run(f, "NCNWriter", ncn)))
+            Assert.Equal(6, File.ReadAllLines(ncn).Length)
+            Assert.StartsWith("P3 929.289 929.289 99.9 ", File.ReadAllLines(ncn).Last())
             f.PointsGridView.Rows.Clear()
             Run(f, "NCNReader", ncn)
             Assert.Equal("P1|929.289|929.289|99.9", Row(f.PointsGridView, 1, 4))
@@ -172,7 +181,7 @@ Public Class Form1Tests
             Threading.Thread.CurrentThread.CurrentCulture = culture
             Assert.StartsWith("P2 2139.68 2139.68 81.487 ", File.ReadAllLines(ncn)(3))
             ' A points grid shorter than the observations grid gives a message, not a crash.
-            f.PointsGridView.Rows.RemoveAt(3)
+            f.PointsGridView.Rows.Clear()
             Assert.Equal(1, MessageBoxesDuring(Sub() Run(f, "NCNWriter", ncn)))
         End Using
     End Sub
